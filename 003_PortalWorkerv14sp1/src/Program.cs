@@ -1,0 +1,164 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Diagnostics;
+using System.Collections;
+using System.Collections.Generic;
+using OpennessInterface;
+using OpennessInterface.ViewModel;
+using System.Reflection;
+
+namespace PortalWorkerv14sp1
+{
+    class Program
+    {
+        /// <summary>
+        /// Runs the extraction in stages, each only if the previous ones succeeded, and returns an
+        /// extractor status as the exit code.
+        /// </summary>
+        static int Main(string[] args)
+        {
+            eExtractorStatus rc = eExtractorStatus.ok;
+            bool bWriteRes = true;
+            Diags.InitDiags();
+            Diags.WriteDiags("Enter Main (14sp1)", Diags.DiagCategory.StackTrace);
+            CCommandLineParser cmdLine = CCommandLineParser.ParseCommandLineArguments(args, false);
+
+            string errMsg = "";
+            if (!cmdLine.IsValid(ref errMsg))
+            {
+                if (cmdLine.InternalBuild)   // display usage info, for internal builds only (not customer facing)
+                {
+                    if (!string.IsNullOrEmpty(errMsg))
+                    { 
+                        System.Console.WriteLine(errMsg);
+                    }
+                    FileVersionInfo version = FileVersionInfo.GetVersionInfo(Assembly.GetEntryAssembly().Location);
+                    System.Console.WriteLine(cmdLine.ShowUsage(Path.GetFileName(Process.GetCurrentProcess().MainModule.FileName), version.FileVersion));  //print usage info to the output console
+                }
+                // Invalid arguments return -1, which lies outside the status values returned
+                // below.
+                return -1;
+            }
+            // Standalone runs may still print a warning text from a command line that is valid.
+            if ((cmdLine.Standalone) && (!string.IsNullOrEmpty(errMsg)))
+            { 
+                System.Console.WriteLine(errMsg);
+            }
+
+            Utilities.RegisterPathSearch(Path.GetExtension(cmdLine.InputFile));   // set-up search path env variable: GTW-61659
+
+            CClientInterface clientInterface = null;
+            IOpennessInterface opennessInterface = null;
+            try
+            {
+                clientInterface = new CClientInterface(cmdLine);
+
+                // The output interface is checked first, since every later stage reports through
+                // it.
+                if (clientInterface == null || clientInterface.CanWriteToInterface() == false)
+                {
+                    rc = eExtractorStatus.output_file_write_failed;  // return the status to caller
+                }
+                else
+                {
+                    bWriteRes = clientInterface.WriteStatus(messageType.preparing, "");
+                }
+
+                // A failed status write also stops later stages, while rc stays ok.
+                if (bWriteRes && rc == eExtractorStatus.ok)
+                {
+                    opennessInterface = new COpennessInterface(cmdLine.SaveIntermediateFiles);
+                    if (opennessInterface != null && opennessInterface.Initialize() == false)
+                    {
+                        rc = eExtractorStatus.tia_portal_init_failed;   // return the status to caller
+                    }
+                    else
+                    {
+                        bWriteRes = clientInterface.WriteStatus(messageType.loading_project, Path.GetFileNameWithoutExtension(cmdLine.InputFile));
+                    }
+                }
+
+                if (bWriteRes && rc == eExtractorStatus.ok)
+                {
+                        // OpenProject returns false only when no portal exists; open errors arrive
+                        // as exceptions caught below.
+                        if (opennessInterface.OpenProject(cmdLine.InputFile) == false)
+                        {
+                            rc = eExtractorStatus.unable_to_open_project;   // return the status to caller
+                        }
+                        else
+                        {
+                            bWriteRes = clientInterface.WriteStatus(messageType.processing_item, "");
+                        }
+                }
+
+                if (bWriteRes && rc == eExtractorStatus.ok)
+                {
+                    IList devices = new List<CDeviceItemView>();
+                    opennessInterface.GetDevices(devices, clientInterface);
+                    Diags.WriteDiags("Enter clientInterface.WriteData, output file = " + cmdLine.OutputFile, Diags.DiagCategory.StackTrace);
+                    // The data write result is only logged; the exit status does not depend on it.
+                    int nRc = clientInterface.WriteData(devices, cmdLine.OutputFile);
+                    Diags.WriteDiags("Exit clientInterface.WriteData, return code is " + nRc, Diags.DiagCategory.StackTrace);
+                    Diags.WriteDiags("Enter clientInterface.WriteStatus", Diags.DiagCategory.StackTrace);
+                    bool res = clientInterface.WriteStatus(messageType.finished_project, Path.GetFileNameWithoutExtension(cmdLine.InputFile)); 
+                    Diags.WriteDiags("Exit clientInterface.WriteStatus", Diags.DiagCategory.StackTrace);
+
+                    if (!res)
+                    {
+                        Diags.WriteDiags("clientInterface.WriteStatus failed", Diags.DiagCategory.All);
+                    }
+                }
+            }
+            catch (OpennessInterface.CAPIInitializeException exc)
+            {
+                Diags.WriteDiags("CAPIInitializeException: " + exc.Message, Diags.DiagCategory.All);  // handled in Project.cs but leave in here also for safety
+                // clientInterface is null here if its constructor threw, and this call would then
+                // throw out of Main.
+                clientInterface.WriteStatus(messageType.error, exc.Message);  // passes a string back to the caller
+                rc = eExtractorStatus.tia_portal_init_failed;   // return the status to caller
+            }
+            catch (OpennessInterface.CProjectOpenException exc)
+            {
+                Diags.WriteDiags("CProjectOpenException: " + exc.Message, Diags.DiagCategory.All);
+                clientInterface.WriteStatus(messageType.error, exc.Message);   // passes a string back to the caller
+                rc = eExtractorStatus.unable_to_open_project;   // return the status to caller
+            }
+            catch (OpennessInterface.CTagExtractionException exc)
+            {
+                Diags.WriteDiags("CTagExtractionException: " + exc.Message, Diags.DiagCategory.All);
+                clientInterface.WriteStatus(messageType.error, exc.Message);
+                rc = eExtractorStatus.unable_to_parse_tags;   // return the status to caller
+            }
+            catch (UriFormatException exc)
+            {
+                // Treated as an output write failure, and shown on the console only in standalone
+                // mode.
+                Diags.WriteDiags("UriFormatException: " + exc.Message, Diags.DiagCategory.All);
+                if (cmdLine.Standalone)
+                {
+                    Console.WriteLine(messageType.error.ToString() + ": " + exc.Message);
+                }
+                rc = eExtractorStatus.output_file_write_failed;  // return the status to caller
+            }
+            catch (Exception exc)
+            {
+                Diags.WriteDiags("Other Exception: " + exc.Message, Diags.DiagCategory.All);
+                clientInterface.WriteStatus(messageType.error, exc.Message);
+                rc = eExtractorStatus.other_error;   // return the status to caller
+            }
+            finally
+            {
+                // Null when creating the client interface failed, so nothing needs closing.
+                if (clientInterface != null)
+                {
+                    clientInterface.Close();
+                }
+            }
+
+            Diags.WriteDiags("Exit Main", Diags.DiagCategory.StackTrace);
+            return (int)rc;
+        }
+    }
+}
