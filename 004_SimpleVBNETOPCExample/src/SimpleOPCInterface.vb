@@ -340,4 +340,90 @@ Partial Public Class SimpleOPCInterface
 	''' The write handler does nothing while this is Nothing.
 	''' </summary>
 	Private WithEvents ConnectedGroup As OPCGroup
+	
+	Private ConnectedOPCServer As OPCServer
+	
+	'The item name boxes: box i - 1 names the item at index i of ItemServerHandles
+	Private OPCItemName() As System.Windows.Forms.TextBox
+	
+	Private Sub SimpleOPCInterface_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+		'The control arrays count from 1, as the write handler's WriteIndex does
+		OPCItemName = New System.Windows.Forms.TextBox() {_OPCItemName_0, _OPCItemName_1, _OPCItemName_2, _OPCItemName_3, _OPCItemName_4, _OPCItemName_5, _OPCItemName_6, _OPCItemName_7, _OPCItemName_8, _OPCItemName_9}
+		OPCItemValueToWrite = New Object() {Nothing, _OPCItemValueToWrite_0, _OPCItemValueToWrite_1, _OPCItemValueToWrite_2, _OPCItemValueToWrite_3, _OPCItemValueToWrite_4, _OPCItemValueToWrite_5, _OPCItemValueToWrite_6, _OPCItemValueToWrite_7, _OPCItemValueToWrite_8, _OPCItemValueToWrite_9}
+		OPCItemWriteButton = New Object() {Nothing, _OPCItemWriteButton_0, _OPCItemWriteButton_1, _OPCItemWriteButton_2, _OPCItemWriteButton_3, _OPCItemWriteButton_4, _OPCItemWriteButton_5, _OPCItemWriteButton_6, _OPCItemWriteButton_7, _OPCItemWriteButton_8, _OPCItemWriteButton_9}
+		Dim i As Short
+		For i = 1 To NUMITEMS
+			AddHandler CType(OPCItemWriteButton(i), System.Windows.Forms.Button).Click, AddressOf OPCItemWriteButton_Click
+		Next i
+	End Sub
+	
+	Private Sub OPCServerConnect_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPCServerConnect.Click
+		Try
+			ConnectedOPCServer = New OPCServer
+			ConnectedOPCServer.Connect(OPCServerName.Text, OPCNodeName.Text)
+			OPCServerConnect.Enabled = False
+			OPCGroupName.Enabled = True
+			GroupUpdateRate.Enabled = True
+			GroupDeadBand.Enabled = True
+			GroupActiveState.Enabled = True
+			AddOPCGroup.Enabled = True
+		Catch excep As Exception
+			ConnectedOPCServer = Nothing
+			MessageBox.Show("OPC server connect failed with exception: " & excep.Message, "SimpleOPCInterface Exception", MessageBoxButtons.OK)
+		End Try
+	End Sub
+	
+	Private Sub AddOPCGroup_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AddOPCGroup.Click
+		Try
+			Dim UpdateRate As Integer = CInt(GroupUpdateRate.Text)
+			Dim DeadBand As Single = CSng(GroupDeadBand.Text)
+			ConnectedGroup = ConnectedOPCServer.OPCGroups.Add(OPCGroupName.Text)
+			ConnectedGroup.UpdateRate = UpdateRate
+			ConnectedGroup.DeadBand = DeadBand
+			ConnectedGroup.IsActive = GroupActiveState.Checked
+			AddOPCGroup.Enabled = False
+			Dim i As Short
+			For i = 1 To NUMITEMS
+				OPCItemName(i - 1).Enabled = True
+			Next i
+			OPCAddItems.Enabled = True
+		Catch excep As Exception
+			MessageBox.Show("OPC server add group failed with exception: " & excep.Message, "SimpleOPCInterface Exception", MessageBoxButtons.OK)
+		End Try
+	End Sub
+	
+	''' <summary>
+	''' Adds the items named in the item boxes. An item that the server takes gets its write controls;
+	''' the IDs it refuses are listed with the server's error codes (empty boxes are not listed).
+	''' </summary>
+	Private Sub OPCAddItems_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OPCAddItems.Click
+		Try
+			Dim i As Short
+			Dim OPCItemIDs(NUMITEMS) As String
+			Dim ClientHandles(NUMITEMS) As Integer
+			Dim AddItemServerErrors As System.Array
+			Dim Refused As String = ""
+			For i = 1 To NUMITEMS
+				OPCItemIDs(i) = OPCItemName(i - 1).Text
+				ClientHandles(i) = i
+			Next i
+			ConnectedGroup.OPCItems.AddItems(NUMITEMS, OPCItemIDs, ClientHandles, ItemServerHandles, AddItemServerErrors)
+			ReDim OPCItemIsArray(NUMITEMS)
+			For i = 1 To NUMITEMS
+				If AddItemServerErrors(i) = 0 Then
+					Dim ItemValue As Object = ConnectedGroup.OPCItems.GetOPCItem(ItemServerHandles(i)).Value
+					If IsArray(ItemValue) Then OPCItemIsArray(i) = UBound(ItemValue) - LBound(ItemValue) + 1
+				ElseIf OPCItemIDs(i) <> "" Then
+					Refused = Refused & vbCrLf & OPCItemIDs(i) & ": " & AddItemServerErrors(i)
+				End If
+				OPCItemValueToWrite(i).Enabled = (AddItemServerErrors(i) = 0)
+				OPCItemWriteButton(i).Enabled = (AddItemServerErrors(i) = 0)
+			Next i
+			If Refused <> "" Then
+				MsgBox("AddItems Server Error:" & Refused, MsgBoxStyle.Exclamation)
+			End If
+		Catch excep As Exception
+			MessageBox.Show("OPC server add items failed with exception: " & excep.Message, "SimpleOPCInterface Exception", MessageBoxButtons.OK)
+		End Try
+	End Sub
 End Class
