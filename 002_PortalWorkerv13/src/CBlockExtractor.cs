@@ -1,5 +1,6 @@
 using System.Xml.Linq;
 using System.Linq;
+using OpennessInterface;
 using OpennessInterface.ViewModel.ProgramBlock;
 
 namespace PortalWorkerv13
@@ -134,9 +135,9 @@ namespace PortalWorkerv13
         {
             Diags.WriteDiags("Enter ParseDataBlock, path = " + strPath, Diags.DiagCategory.StackTrace);
 
-            // Only a backslash is treated as a separator, which matches Windows paths from
-            // Path.GetTempPath or the assembly directory.
-            string fileName = strPath.Substring(strPath.LastIndexOf('\\') + 1);
+            // The file name follows the last backslash or directory separator, which matches the
+            // paths from Path.GetTempPath or the assembly directory on Windows and under Mono.
+            string fileName = strPath.Substring(strPath.LastIndexOfAny(new[] { '\\', System.IO.Path.DirectorySeparatorChar }) + 1);
 
             var xDocument = XElement.Load(strPath);
 

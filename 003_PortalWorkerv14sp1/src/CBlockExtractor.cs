@@ -4,6 +4,7 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Diagnostics;
 
+using OpennessInterface;
 using OpennessInterface.ViewModel.ProgramBlock;
 using OpennessInterface.TIAPortalUtilities;
 
@@ -117,9 +118,9 @@ namespace PortalWorkerv14sp1
             Diags.WriteDiags("Enter ParseDataBlock, path = " + strPath, Diags.DiagCategory.StackTrace);
             // Will return the XMl doc element
             XElement xDoc = XElement.Load(strPath);
-            // Only a backslash is treated as a separator here, so the file name is taken from a
-            // Windows-style path.
-            string fileName = strPath.Substring(strPath.LastIndexOf('\\') + 1);
+            // The file name follows the last backslash or directory separator, so it is taken from
+            // a Windows-style path and from a Mono one.
+            string fileName = strPath.Substring(strPath.LastIndexOfAny(new[] { '\\', System.IO.Path.DirectorySeparatorChar }) + 1);
 
             // first get SW.Blocks.InstanceDB from the first config element
             // There is not way to handle the fact that some items may have SW.Blocks.GlobalDB, so if InstanceDB is not found, re-try using GlobalDB

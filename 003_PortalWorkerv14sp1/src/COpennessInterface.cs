@@ -88,11 +88,11 @@ namespace PortalWorkerv14sp1
                             devices.Add(cDeviceItemView);
                             // Root-level devices are named by controller name alone, unlike
                             // devices inside groups, which get their group path as prefix.
-                            m_clientInterface.WriteStatus(messageType.processing_item, deviceController.TagTableGroup.Name);
+                            m_clientInterface.WriteStatus(messageType.DEVICE, deviceController.TagTableGroup.Name);
                             ParseTagTableGroupTagTableGroups(deviceController.TagTableGroup, cDeviceItemView,
                                 TIATagNameHelper.MakeSafeTagName(deviceController.TagTableGroup.Name));
 
-                            m_clientInterface.WriteStatus(messageType.processing_item, deviceController.BlockGroup.Name);
+                            m_clientInterface.WriteStatus(messageType.DEVICE, deviceController.BlockGroup.Name);
                             ParseBlockGroupBlockGroups(deviceController.BlockGroup, cDeviceItemView,
                                 TIATagNameHelper.MakeSafeTagName(deviceController.BlockGroup.Name));
                         }
@@ -100,7 +100,7 @@ namespace PortalWorkerv14sp1
 
                     foreach (DeviceUserGroup group in m_project.DeviceGroups)
                     {
-                        m_clientInterface.WriteStatus(messageType.processing_item, group.Name);
+                        m_clientInterface.WriteStatus(messageType.DEVICE, group.Name);
                         ParseDeviceGroupDeviceGroups(group, devices, TIATagNameHelper.MakeSafeTagName(group.Name));
                     }
                 }
@@ -131,18 +131,18 @@ namespace PortalWorkerv14sp1
 
             foreach (Device device in group.Devices)
             {
-                m_clientInterface.WriteStatus(messageType.processing_item, device.Name);
+                m_clientInterface.WriteStatus(messageType.DEVICE, device.Name);
                 PlcSoftware deviceController = GetDeviceControllerTargets(device);
                 if (deviceController != null)
                 {
-                    m_clientInterface.WriteStatus(messageType.processing_item, deviceController.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, deviceController.Name);
                     CDeviceItemView cDeviceItemView = new CDeviceItemView() { Name = (String.IsNullOrEmpty(path)) ? TIATagNameHelper.MakeSafeTagName(deviceController.Name) :
                             TIATagNameHelper.MakeSafeTagName(path, deviceController.Name) };
                     cDevices.Add(cDeviceItemView);
-                    m_clientInterface.WriteStatus(messageType.processing_item, deviceController.TagTableGroup.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, deviceController.TagTableGroup.Name);
                     ParseTagTableGroupTagTableGroups(deviceController.TagTableGroup, cDeviceItemView,
                                 TIATagNameHelper.MakeSafeTagName(deviceController.TagTableGroup.Name));
-                    m_clientInterface.WriteStatus(messageType.processing_item, deviceController.BlockGroup.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, deviceController.BlockGroup.Name);
                     ParseBlockGroupBlockGroups(deviceController.BlockGroup, cDeviceItemView,
                                 TIATagNameHelper.MakeSafeTagName(deviceController.BlockGroup.Name));
                 }
@@ -178,7 +178,7 @@ namespace PortalWorkerv14sp1
                 // user groups get the path prefix.
                 if (tagTable.Parent is PlcTagTableUserGroup)
                 {
-                    m_clientInterface.WriteStatus(messageType.processing_item, tagTable.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, tagTable.Name);
                     tTableView.Name = TIATagNameHelper.MakeSafeTagName(path, tagTable.Name);
                     // Name is set before parsing so tags get the table name as prefix.
                     ParseTagTable(tagTable, tTableView);
@@ -220,7 +220,7 @@ namespace PortalWorkerv14sp1
                 DataBlock db = block as DataBlock;
                 if (db != null)
                 {
-                    m_clientInterface.WriteStatus(messageType.processing_item, db.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, db.Name);
                     CProgramBlockView tBlockView = new CProgramBlockView();
                     ParseDataBlock(db, ref tBlockView);
                     // Blocks in user groups are renamed with their group path after parsing, so
@@ -261,7 +261,7 @@ namespace PortalWorkerv14sp1
             {
                 try
                 {
-                    m_clientInterface.WriteStatus(messageType.processing_item, tag.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, tag.Name);
                     CTagView tTagView = new CTagView()
                     {
                         Name =
@@ -271,7 +271,7 @@ namespace PortalWorkerv14sp1
                         DataType = tag.DataTypeName,
                         Description = tag.Comment.Items.Find(m_project.LanguageSettings.ReferenceLanguage).Text
                     };
-                    m_clientInterface.WriteStatus(messageType.processing_item, tTagView.Name);
+                    m_clientInterface.WriteStatus(messageType.DEVICE, tTagView.Name);
                     tTableView.Tags.Add(tTagView);
                 }
                 catch (Exception e)
@@ -431,7 +431,7 @@ namespace PortalWorkerv14sp1
             Diags.WriteDiags("Enter GetDeviceControllerTargets", Diags.DiagCategory.StackTrace);
             foreach (DeviceItem deviceItem in device.DeviceItems)
             {
-                m_clientInterface.WriteStatus(messageType.processing_item, device.Name);
+                m_clientInterface.WriteStatus(messageType.DEVICE, device.Name);
                 var softwareContainer = deviceItem.GetService<SoftwareContainer>();
                 if (softwareContainer != null)
                 {

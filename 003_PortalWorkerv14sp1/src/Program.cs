@@ -18,7 +18,7 @@ namespace PortalWorkerv14sp1
         /// </summary>
         static int Main(string[] args)
         {
-            eExtractorStatus rc = eExtractorStatus.ok;
+            eExtractorStatus rc = eExtractorStatus.SUCCESS;
             bool bWriteRes = true;
             Diags.InitDiags();
             Diags.WriteDiags("Enter Main (14sp1)", Diags.DiagCategory.StackTrace);
@@ -58,42 +58,42 @@ namespace PortalWorkerv14sp1
                 // it.
                 if (clientInterface == null || clientInterface.CanWriteToInterface() == false)
                 {
-                    rc = eExtractorStatus.output_file_write_failed;  // return the status to caller
+                    rc = eExtractorStatus.INVALID_CLIENT;  // return the status to caller
                 }
                 else
                 {
-                    bWriteRes = clientInterface.WriteStatus(messageType.preparing, "");
+                    bWriteRes = clientInterface.WriteStatus(messageType.VERSION, "");
                 }
 
                 // A failed status write also stops later stages, while rc stays ok.
-                if (bWriteRes && rc == eExtractorStatus.ok)
+                if (bWriteRes && rc == eExtractorStatus.SUCCESS)
                 {
                     opennessInterface = new COpennessInterface(cmdLine.SaveIntermediateFiles);
                     if (opennessInterface != null && opennessInterface.Initialize() == false)
                     {
-                        rc = eExtractorStatus.tia_portal_init_failed;   // return the status to caller
+                        rc = eExtractorStatus.INIT_FAILED;   // return the status to caller
                     }
                     else
                     {
-                        bWriteRes = clientInterface.WriteStatus(messageType.loading_project, Path.GetFileNameWithoutExtension(cmdLine.InputFile));
+                        bWriteRes = clientInterface.WriteStatus(messageType.PROJECT, Path.GetFileNameWithoutExtension(cmdLine.InputFile));
                     }
                 }
 
-                if (bWriteRes && rc == eExtractorStatus.ok)
+                if (bWriteRes && rc == eExtractorStatus.SUCCESS)
                 {
                         // OpenProject returns false only when no portal exists; open errors arrive
                         // as exceptions caught below.
                         if (opennessInterface.OpenProject(cmdLine.InputFile) == false)
                         {
-                            rc = eExtractorStatus.unable_to_open_project;   // return the status to caller
+                            rc = eExtractorStatus.PROJECT_OPEN_FAILED;   // return the status to caller
                         }
                         else
                         {
-                            bWriteRes = clientInterface.WriteStatus(messageType.processing_item, "");
+                            bWriteRes = clientInterface.WriteStatus(messageType.DEVICE, "");
                         }
                 }
 
-                if (bWriteRes && rc == eExtractorStatus.ok)
+                if (bWriteRes && rc == eExtractorStatus.SUCCESS)
                 {
                     IList devices = new List<CDeviceItemView>();
                     opennessInterface.GetDevices(devices, clientInterface);
@@ -102,7 +102,7 @@ namespace PortalWorkerv14sp1
                     int nRc = clientInterface.WriteData(devices, cmdLine.OutputFile);
                     Diags.WriteDiags("Exit clientInterface.WriteData, return code is " + nRc, Diags.DiagCategory.StackTrace);
                     Diags.WriteDiags("Enter clientInterface.WriteStatus", Diags.DiagCategory.StackTrace);
-                    bool res = clientInterface.WriteStatus(messageType.finished_project, Path.GetFileNameWithoutExtension(cmdLine.InputFile)); 
+                    bool res = clientInterface.WriteStatus(messageType.COMPLETE, Path.GetFileNameWithoutExtension(cmdLine.InputFile)); 
                     Diags.WriteDiags("Exit clientInterface.WriteStatus", Diags.DiagCategory.StackTrace);
 
                     if (!res)
@@ -116,20 +116,20 @@ namespace PortalWorkerv14sp1
                 Diags.WriteDiags("CAPIInitializeException: " + exc.Message, Diags.DiagCategory.All);  // handled in Project.cs but leave in here also for safety
                 // clientInterface is null here if its constructor threw, and this call would then
                 // throw out of Main.
-                clientInterface.WriteStatus(messageType.error, exc.Message);  // passes a string back to the caller
-                rc = eExtractorStatus.tia_portal_init_failed;   // return the status to caller
+                clientInterface.WriteStatus(messageType.ERROR, exc.Message);  // passes a string back to the caller
+                rc = eExtractorStatus.INIT_FAILED;   // return the status to caller
             }
             catch (OpennessInterface.CProjectOpenException exc)
             {
                 Diags.WriteDiags("CProjectOpenException: " + exc.Message, Diags.DiagCategory.All);
-                clientInterface.WriteStatus(messageType.error, exc.Message);   // passes a string back to the caller
-                rc = eExtractorStatus.unable_to_open_project;   // return the status to caller
+                clientInterface.WriteStatus(messageType.ERROR, exc.Message);   // passes a string back to the caller
+                rc = eExtractorStatus.PROJECT_OPEN_FAILED;   // return the status to caller
             }
             catch (OpennessInterface.CTagExtractionException exc)
             {
                 Diags.WriteDiags("CTagExtractionException: " + exc.Message, Diags.DiagCategory.All);
-                clientInterface.WriteStatus(messageType.error, exc.Message);
-                rc = eExtractorStatus.unable_to_parse_tags;   // return the status to caller
+                clientInterface.WriteStatus(messageType.ERROR, exc.Message);
+                rc = eExtractorStatus.TAG_EXTRACTION_FAILED;   // return the status to caller
             }
             catch (UriFormatException exc)
             {
@@ -138,15 +138,15 @@ namespace PortalWorkerv14sp1
                 Diags.WriteDiags("UriFormatException: " + exc.Message, Diags.DiagCategory.All);
                 if (cmdLine.Standalone)
                 {
-                    Console.WriteLine(messageType.error.ToString() + ": " + exc.Message);
+                    Console.WriteLine(messageType.ERROR.ToString() + ": " + exc.Message);
                 }
-                rc = eExtractorStatus.output_file_write_failed;  // return the status to caller
+                rc = eExtractorStatus.INVALID_CLIENT;  // return the status to caller
             }
             catch (Exception exc)
             {
                 Diags.WriteDiags("Other Exception: " + exc.Message, Diags.DiagCategory.All);
-                clientInterface.WriteStatus(messageType.error, exc.Message);
-                rc = eExtractorStatus.other_error;   // return the status to caller
+                clientInterface.WriteStatus(messageType.ERROR, exc.Message);
+                rc = eExtractorStatus.OTHER_FAILURE;   // return the status to caller
             }
             finally
             {

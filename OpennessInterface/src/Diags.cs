@@ -7,7 +7,7 @@ using System.IO;
 using System.Collections.Generic;
 using System.Diagnostics;
 
-namespace PortalWorkerv14sp1
+namespace OpennessInterface
 {
     /// <summary>
     /// Appends to Diags_Extractor.log only after diags.ini has been read. If diags.ini is absent,

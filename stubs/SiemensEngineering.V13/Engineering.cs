@@ -1,0 +1,131 @@
+// Stands in for TIA Portal V13 and its Openness API (namespace Siemens.Engineering), which this
+// machine lacks. Written from the calls of 002_PortalWorkerv13 only. The portal opens the plain
+// project file that stubs/SiemensEngineering.Project/ProjectFile.cs describes and reads.
+
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using Siemens.Engineering.HW;
+using SiemensEngineering.Project;
+
+namespace Siemens.Engineering
+{
+    public enum TiaPortalMode
+    {
+        WithUserInterface,
+        WithoutUserInterface
+    }
+
+    public enum CloseMode
+    {
+        DoNotSaveAnyChange,
+        SaveIfModified
+    }
+
+    [Flags]
+    public enum ExportOptions
+    {
+        None = 0,
+        WithDefaults = 1,
+        WithReadOnly = 2
+    }
+
+    public class EngineeringException : Exception
+    {
+        public EngineeringException(string message, params string[] details) : base(message)
+        {
+            DetailMessageData = details.ToList();
+        }
+
+        public IList<string> DetailMessageData { get; }
+    }
+
+    public class NonRecoverableException : Exception
+    {
+        public NonRecoverableException(string message, params string[] details) : base(message)
+        {
+            DetailMessageData = details.ToList();
+        }
+
+        public IList<string> DetailMessageData { get; }
+    }
+
+    public class TiaPortal : IDisposable
+    {
+        public TiaPortal(TiaPortalMode mode)
+        {
+            Projects = new ProjectComposition();
+        }
+
+        public ProjectComposition Projects { get; }
+
+        public void Dispose() { }
+    }
+
+    public class ProjectComposition
+    {
+        /// <summary>
+        /// A missing or unreadable project file throws EngineeringException.
+        /// </summary>
+        public Project Open(string path)
+        {
+            try
+            {
+                return new Project(ProjectFile.Load(path));
+            }
+            catch (Exception e) when (e is IOException || e is UnauthorizedAccessException || e is System.Xml.XmlException ||
+                                      e is InvalidDataException || e is ArgumentException)
+            {
+                throw new EngineeringException(e.Message, "Project '" + path + "' could not be opened", e.Message);
+            }
+        }
+    }
+
+    public class Project
+    {
+        internal Project(ProjectFile file)
+        {
+            Devices = file.Devices.Select(d => new Device(d)).ToList();
+            DeviceFolders = file.DeviceGroups.Select(g => new DeviceUserFolder(g)).ToList();
+        }
+
+        public IList<Device> Devices { get; }
+        public IList<DeviceUserFolder> DeviceFolders { get; }
+
+        public void Close(CloseMode mode) { }
+    }
+
+    public class DeviceUserFolder
+    {
+        internal DeviceUserFolder(PfDeviceGroup group)
+        {
+            Name = group.Name;
+            Devices = group.Devices.Select(d => new Device(d)).ToList();
+            Folders = group.Groups.Select(g => new DeviceUserFolder(g)).ToList();
+        }
+
+        public string Name { get; }
+        public IList<Device> Devices { get; }
+        public IList<DeviceUserFolder> Folders { get; }
+    }
+
+    public class MultilingualText
+    {
+        private readonly Dictionary<string, string> m_texts;
+
+        internal MultilingualText(Dictionary<string, string> texts)
+        {
+            m_texts = texts;
+        }
+
+        /// <summary>
+        /// The text in the culture, or "" when it has none.
+        /// </summary>
+        public string GetText(CultureInfo culture)
+        {
+            return m_texts.TryGetValue(culture.Name, out string text) ? text : "";
+        }
+    }
+}
