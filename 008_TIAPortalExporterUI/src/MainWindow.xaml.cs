@@ -11,6 +11,7 @@ using System.ComponentModel;
 using System.Threading;
 using System.Threading.Tasks;
 using TIAPortalExporter.CustomControls;
+using OpennessInterface;
 using Properties = TIAPortalExporter.Properties;
 
 namespace TIAPortalExporterUI

@@ -147,6 +147,11 @@ namespace OpennessInterface
             return m_bDiagsInitialized;
         }
 
+        /// <summary>
+        /// How long the exporter UI waits for a worker to finish, in milliseconds.
+        /// </summary>
+        public static int m_nTimeoutMS = 600000;
+
         private static bool m_bDiagsInitialized = false;
         private static bool m_bStackTrace = false;
         private static bool m_bShowXML = false;

@@ -1,0 +1,9 @@
+namespace TIAPortalExporterUI
+{
+    /// <summary>
+    /// Starts the program with MainWindow (StartupUri in App.xaml)
+    /// </summary>
+    public partial class App : System.Windows.Application
+    {
+    }
+}
