@@ -12,12 +12,6 @@ using SiemensEngineering.Project;
 
 namespace Siemens.Engineering
 {
-    public enum TiaPortalMode
-    {
-        WithUserInterface,
-        WithoutUserInterface
-    }
-
     public enum CloseMode
     {
         DoNotSaveAnyChange,
@@ -30,38 +24,6 @@ namespace Siemens.Engineering
         None = 0,
         WithDefaults = 1,
         WithReadOnly = 2
-    }
-
-    public class EngineeringException : Exception
-    {
-        public EngineeringException(string message, params string[] details) : base(message)
-        {
-            DetailMessageData = details.ToList();
-        }
-
-        public IList<string> DetailMessageData { get; }
-    }
-
-    public class NonRecoverableException : Exception
-    {
-        public NonRecoverableException(string message, params string[] details) : base(message)
-        {
-            DetailMessageData = details.ToList();
-        }
-
-        public IList<string> DetailMessageData { get; }
-    }
-
-    public class TiaPortal : IDisposable
-    {
-        public TiaPortal(TiaPortalMode mode)
-        {
-            Projects = new ProjectComposition();
-        }
-
-        public ProjectComposition Projects { get; }
-
-        public void Dispose() { }
     }
 
     public class ProjectComposition
