@@ -2,7 +2,6 @@ using System;
 using System.Drawing;
 using System.Windows.Forms;
 using System.Reflection;
-using xi_common;
 
 namespace xi_gui {
     public partial class CAddSSLCertDlg : Form {

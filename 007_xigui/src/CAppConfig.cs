@@ -245,7 +245,9 @@ namespace xi_gui
             // is in the LocalMachine store.
             var cert = new System.Security.Cryptography.X509Certificates.X509Certificate2(rawCert, "", System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.MachineKeySet | System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.PersistKeySet);
 
-            cert.FriendlyName = COEMInfo.Instance.CompanyName + "/" + System.Environment.UserDomainName;
+            // Only Windows stores a friendly name; Mono on Unix throws when it is set.
+            if (System.Environment.OSVersion.Platform == System.PlatformID.Win32NT)
+                cert.FriendlyName = COEMInfo.Instance.CompanyName + "/" + System.Environment.UserDomainName;
             return cert;
         }
 
@@ -270,7 +272,9 @@ namespace xi_gui
             byte[] rawCert   = CCertificate.CreateSelfSignCertificatePfx(strSubject, before, after);
             var cert = new System.Security.Cryptography.X509Certificates.X509Certificate2(rawCert, "", System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.MachineKeySet | System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.PersistKeySet);
 
-            cert.FriendlyName = COEMInfo.Instance.CompanyName + "/" + System.Environment.UserDomainName + "SSL";
+            // Only Windows stores a friendly name; Mono on Unix throws when it is set.
+            if (System.Environment.OSVersion.Platform == System.PlatformID.Win32NT)
+                cert.FriendlyName = COEMInfo.Instance.CompanyName + "/" + System.Environment.UserDomainName + "SSL";
             return cert;
         }
 

@@ -2,8 +2,6 @@ namespace xi_gui {
 using System;
 using System.ServiceModel;
 using System.ServiceModel.Configuration;
-using Xi.Contracts;
-using Xi.Common;
 
 /// <summary>
 /// Adds four basicHttp binding configurations and the resource management, read, write and poll
@@ -16,11 +14,11 @@ internal class CBasicHttpConfig : IBindingConfig {
 
         // The client credential follows BasicHttpAuth: Basic selects HTTP basic auth, and any
         // other value selects a client certificate.
-        HttpClientCredentialType cClientCredential = CConfig.Instance.AppConfig.BasicHttpAuth == CConfig.Credential.Basic ?
+        HttpClientCredentialType cClientCredential = CConfig.Instance.AppConfig.BasicHttpAuth == CAppConfig.http_authentication.Basic ?
             HttpClientCredentialType.Basic : HttpClientCredentialType.Certificate;
         // Derived from the same setting, so the message credential stays paired with the transport
         // one: Basic gives UserName, and anything else gives Certificate.
-        BasicHttpMessageCredentialType cBasicHttpMsgCredentialType = CConfig.Instance.AppConfig.BasicHttpAuth == CConfig.Credential.Basic ?
+        BasicHttpMessageCredentialType cBasicHttpMsgCredentialType = CConfig.Instance.AppConfig.BasicHttpAuth == CAppConfig.http_authentication.Basic ?
             BasicHttpMessageCredentialType.UserName : BasicHttpMessageCredentialType.Certificate;
         // 1. HTTP - CA signed certs (server), cert / basic authentication (client)
         BasicHttpBindingElement cBH1 = new BasicHttpBindingElement();

@@ -1,4 +1,3 @@
-using xi_mfg;
 using xi_gui;
 
 namespace xi_gui {

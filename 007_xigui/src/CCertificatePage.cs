@@ -1,9 +1,6 @@
 using System;
 using System.Windows.Forms;
 using System.Security.Cryptography.X509Certificates;
-using xi_common;
-using xi_common_support;
-using xi_mfg;
 
 namespace xi_gui {
     public partial class CCertificatePage : IBaseInterface {

@@ -663,10 +663,10 @@ namespace xi_gui
         private void start_Click(object sender, EventArgs e)
         {
             // Yes hands the edits to the main dialog's OnApply. Start below runs only when that
-            // returns false or no edits are pending or the user answers No.
+            // returns true or no edits are pending or the user answers No.
             if (Change && DialogResult.Yes == MessageBox.Show("There are edits that have not been applied. Would you like to apply these edits before starting the service?", "Apply Changes", MessageBoxButtons.YesNo))
             {
-                if ((ParentForm as CMainDlg).OnApply())
+                if (!(ParentForm as CMainDlg).OnApply())
                 {
                     return;
                 }                

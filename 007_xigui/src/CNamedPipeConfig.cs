@@ -3,8 +3,6 @@ using System;
 using System.ServiceModel;
 using System.Net.Security;
 using System.ServiceModel.Configuration;
-using Xi.Contracts;
-using Xi.Common;
 
 internal class CNamedPipeConfig : IBindingConfig {
     /// <summary>

@@ -5,7 +5,6 @@ using System.Drawing;
 using System.Reflection;
 using System.Security.Cryptography.X509Certificates;
 using System.Windows.Forms;
-using xi_common;
 
 namespace xi_gui
 {
@@ -143,7 +142,7 @@ namespace xi_gui
 			{
 				// Sub-item order follows the Columns collection (subject, issuer, expiry), not the
 				// designer's DisplayIndex.
-				string[] arr_str = new string[]{ cert.Subject, cert.IssuerName.ToString(), cert.NotAfter.ToString() };
+				string[] arr_str = new string[]{ cert.Subject, cert.IssuerName.Name, cert.NotAfter.ToString() };
 
 				ListViewItem lvitem = new ListViewItem(arr_str);
 				// Tag keeps the store's certificate, so Remove and View act on that object rather
