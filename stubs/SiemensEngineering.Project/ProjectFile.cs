@@ -52,9 +52,22 @@ namespace SiemensEngineering.Project
         public List<PfDeviceGroup> DeviceGroups;
 
         /// <summary>
-        /// Throws IOException (a missing file too), System.Xml.XmlException or InvalidDataException.
+        /// A missing or unreadable project file throws EngineeringException, as the portal does.
         /// </summary>
         public static ProjectFile Load(string strPath)
+        {
+            try
+            {
+                return Read(strPath);
+            }
+            catch (Exception e) when (e is IOException || e is UnauthorizedAccessException || e is System.Xml.XmlException ||
+                                      e is InvalidDataException || e is ArgumentException)
+            {
+                throw new Siemens.Engineering.EngineeringException(e.Message, "Project '" + strPath + "' could not be opened", e.Message);
+            }
+        }
+
+        private static ProjectFile Read(string strPath)
         {
             XElement root = XDocument.Load(strPath).Root;
             if (root.Name != "Project")
@@ -216,6 +229,17 @@ namespace SiemensEngineering.Project
         public string Address;
         public string Error;
         public Dictionary<string, string> Comments;
+
+        /// <summary>
+        /// A tag the project file marks with an Error code cannot be read: the exception's message
+        /// is that code.
+        /// </summary>
+        public string ReadAddress()
+        {
+            if (Error != null)
+                throw new Siemens.Engineering.EngineeringException(Error, "The address of tag '" + Name + "' cannot be read", Error);
+            return Address;
+        }
     }
 
     internal class PfBlockGroup
@@ -251,6 +275,16 @@ namespace SiemensEngineering.Project
         }
 
         public const string InterfaceNamespace = "urn:openness-stand-in:SW:Interface";
+
+        /// <summary>
+        /// Saves the block's export document; an existing file is not overwritten (EngineeringException).
+        /// </summary>
+        public void SaveExport(XElement document, string strPath)
+        {
+            if (File.Exists(strPath))
+                throw new Siemens.Engineering.EngineeringException("The file exists", "Export of block '" + Name + "' failed", "The file '" + strPath + "' exists");
+            new XDocument(document).Save(strPath);
+        }
     }
 
     internal class PfMember

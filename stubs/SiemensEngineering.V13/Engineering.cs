@@ -33,15 +33,7 @@ namespace Siemens.Engineering
         /// </summary>
         public Project Open(string path)
         {
-            try
-            {
-                return new Project(ProjectFile.Load(path));
-            }
-            catch (Exception e) when (e is IOException || e is UnauthorizedAccessException || e is System.Xml.XmlException ||
-                                      e is InvalidDataException || e is ArgumentException)
-            {
-                throw new EngineeringException(e.Message, "Project '" + path + "' could not be opened", e.Message);
-            }
+            return new Project(ProjectFile.Load(path));
         }
     }
 

@@ -63,19 +63,7 @@ namespace Siemens.Engineering.SW
         public string DataTypeName => m_tag.DataType;
         public MultilingualText Comment { get; }
 
-        /// <summary>
-        /// A tag the project file marks with an Error code cannot be read: the exception's message
-        /// is that code.
-        /// </summary>
-        public string LogicalAddress
-        {
-            get
-            {
-                if (m_tag.Error != null)
-                    throw new EngineeringException(m_tag.Error, "The address of tag '" + m_tag.Name + "' cannot be read", m_tag.Error);
-                return m_tag.Address;
-            }
-        }
+        public string LogicalAddress => m_tag.ReadAddress();
     }
 
     public abstract class BlockFolderBase
@@ -140,9 +128,7 @@ namespace Siemens.Engineering.SW
         /// </summary>
         public void Export(string path, ExportOptions options)
         {
-            if (File.Exists(path))
-                throw new EngineeringException("The file exists", "Export of block '" + Name + "' failed", "The file '" + path + "' exists");
-            new XDocument(
+            m_block.SaveExport(
                 new XElement("Document",
                     new XElement("SW.DataBlock", new XAttribute("ID", "0"),
                         new XElement("AttributeList",
@@ -150,8 +136,8 @@ namespace Siemens.Engineering.SW
                             (m_block.InstanceOf != null) ? new XElement("InstanceOfName", m_block.InstanceOf) : null,
                             m_block.InterfaceElement((options & ExportOptions.WithReadOnly) != 0),
                             new XElement("Name", m_block.Name),
-                            new XElement("Number", m_block.Number)))))
-                .Save(path);
+                            new XElement("Number", m_block.Number)))),
+                path);
         }
     }
 }

@@ -31,15 +31,7 @@ namespace Siemens.Engineering
         /// </summary>
         public Project Open(FileInfo path)
         {
-            try
-            {
-                return new Project(ProjectFile.Load(path.FullName));
-            }
-            catch (Exception e) when (e is IOException || e is UnauthorizedAccessException || e is System.Xml.XmlException ||
-                                      e is InvalidDataException || e is ArgumentException)
-            {
-                throw new EngineeringException(e.Message, "Project '" + path.FullName + "' could not be opened", e.Message);
-            }
+            return new Project(ProjectFile.Load(path.FullName));
         }
     }
 

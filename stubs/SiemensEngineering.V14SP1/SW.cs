@@ -85,19 +85,7 @@ namespace Siemens.Engineering.SW.Tags
         public string DataTypeName => m_tag.DataType;
         public MultilingualText Comment { get; }
 
-        /// <summary>
-        /// A tag the project file marks with an Error code cannot be read: the exception's message
-        /// is that code.
-        /// </summary>
-        public string LogicalAddress
-        {
-            get
-            {
-                if (m_tag.Error != null)
-                    throw new EngineeringException(m_tag.Error, "The address of tag '" + m_tag.Name + "' cannot be read", m_tag.Error);
-                return m_tag.Address;
-            }
-        }
+        public string LogicalAddress => m_tag.ReadAddress();
     }
 }
 
@@ -170,17 +158,15 @@ namespace Siemens.Engineering.SW.Blocks
         /// </summary>
         public void Export(FileInfo path, ExportOptions options)
         {
-            if (path.Exists)
-                throw new EngineeringException("The file exists", "Export of block '" + Name + "' failed", "The file '" + path.FullName + "' exists");
-            new XDocument(
+            m_block.SaveExport(
                 new XElement("Document",
                     new XElement("SW.Blocks." + m_block.Type, new XAttribute("ID", "0"),
                         new XElement("AttributeList",
                             m_block.InterfaceElement((options & ExportOptions.WithReadOnly) != 0),
                             (m_block.InstanceOf != null) ? new XElement("InstanceOfName", m_block.InstanceOf) : null,
                             new XElement("Name", m_block.Name),
-                            new XElement("Number", m_block.Number)))))
-                .Save(path.FullName);
+                            new XElement("Number", m_block.Number)))),
+                path.FullName);
         }
     }
 
