@@ -46,6 +46,12 @@
 	Public WithEvents OPCGroupName As System.Windows.Forms.TextBox
 	Public WithEvents OPCNodeName As System.Windows.Forms.TextBox
 	Public WithEvents _OPCItemValueToWrite_0 As System.Windows.Forms.TextBox
+	Public WithEvents Label6 As System.Windows.Forms.Label
+	Public WithEvents Label5 As System.Windows.Forms.Label
+	Public WithEvents Label1 As System.Windows.Forms.Label
+	Public WithEvents lblOPCNodeName As System.Windows.Forms.Label
+	Public WithEvents Label9 As System.Windows.Forms.Label
+	Public WithEvents Label4 As System.Windows.Forms.Label
 	Public WithEvents OPCGroupFrame As System.Windows.Forms.GroupBox
 	Public WithEvents Frame1 As System.Windows.Forms.GroupBox
 	Public WithEvents Frame2 As System.Windows.Forms.GroupBox
@@ -92,6 +98,12 @@
 		Me.OPCNodeName = New System.Windows.Forms.TextBox
 		Me._OPCItemWriteButton_0 = New System.Windows.Forms.Button
 		Me._OPCItemValueToWrite_0 = New System.Windows.Forms.TextBox
+		Me.Label6 = New System.Windows.Forms.Label
+		Me.Label5 = New System.Windows.Forms.Label
+		Me.Label1 = New System.Windows.Forms.Label
+		Me.lblOPCNodeName = New System.Windows.Forms.Label
+		Me.Label9 = New System.Windows.Forms.Label
+		Me.Label4 = New System.Windows.Forms.Label
 		Me.OPCGroupFrame = New System.Windows.Forms.GroupBox
 		Me.Frame1 = New System.Windows.Forms.GroupBox
 		Me.Frame2 = New System.Windows.Forms.GroupBox
@@ -709,6 +721,85 @@
 		Me._OPCItemValueToWrite_0.TabIndex = 52
 		Me._OPCItemValueToWrite_0.Text = "0"
 		'
+		'Label6
+		'
+		Me.Label6.BackColor = System.Drawing.SystemColors.Control
+		Me.Label6.Cursor = System.Windows.Forms.Cursors.Default
+		Me.Label6.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label6.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.Label6.Location = New System.Drawing.Point(48, 96)
+		Me.Label6.Name = "Label6"
+		Me.Label6.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.Label6.Size = New System.Drawing.Size(80, 17)
+		Me.Label6.TabIndex = 12
+		Me.Label6.Text = "Deadband  (%)"
+		'
+		'Label5
+		'
+		Me.Label5.BackColor = System.Drawing.SystemColors.Control
+		Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
+		Me.Label5.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label5.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.Label5.Location = New System.Drawing.Point(32, 64)
+		Me.Label5.Name = "Label5"
+		Me.Label5.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.Label5.Size = New System.Drawing.Size(96, 17)
+		Me.Label5.TabIndex = NUMITEMS
+		Me.Label5.Text = "Update Rate (ms.)"
+		'
+		'Label1
+		'
+		Me.Label1.BackColor = System.Drawing.SystemColors.Control
+		Me.Label1.Cursor = System.Windows.Forms.Cursors.Default
+		Me.Label1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.Label1.Location = New System.Drawing.Point(32, 32)
+		Me.Label1.Name = "Label1"
+		Me.Label1.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.Label1.Size = New System.Drawing.Size(81, 17)
+		Me.Label1.TabIndex = 8
+		Me.Label1.Text = "Group Name"
+		Me.Label1.TextAlign = System.Drawing.ContentAlignment.TopRight
+		'
+		'lblOPCNodeName
+		'
+		Me.lblOPCNodeName.BackColor = System.Drawing.SystemColors.Control
+		Me.lblOPCNodeName.Cursor = System.Windows.Forms.Cursors.Default
+		Me.lblOPCNodeName.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.lblOPCNodeName.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.lblOPCNodeName.Location = New System.Drawing.Point(16, 136)
+		Me.lblOPCNodeName.Name = "lblOPCNodeName"
+		Me.lblOPCNodeName.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.lblOPCNodeName.Size = New System.Drawing.Size(64, 17)
+		Me.lblOPCNodeName.TabIndex = 95
+		Me.lblOPCNodeName.Text = "Node Name"
+		'
+		'Label9
+		'
+		Me.Label9.BackColor = System.Drawing.SystemColors.Control
+		Me.Label9.Cursor = System.Windows.Forms.Cursors.Default
+		Me.Label9.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label9.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.Label9.Location = New System.Drawing.Point(304, 48)
+		Me.Label9.Name = "Label9"
+		Me.Label9.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.Label9.Size = New System.Drawing.Size(81, 17)
+		Me.Label9.TabIndex = 62
+		Me.Label9.Text = "Value to Write"
+		'
+		'Label4
+		'
+		Me.Label4.BackColor = System.Drawing.SystemColors.Control
+		Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
+		Me.Label4.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+		Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.Label4.Location = New System.Drawing.Point(8, 48)
+		Me.Label4.Name = "Label4"
+		Me.Label4.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.Label4.Size = New System.Drawing.Size(121, 17)
+		Me.Label4.TabIndex = 29
+		Me.Label4.Text = "Enter OPC Item Names"
+		'
 		'OPCGroupFrame
 		'
 		Me.OPCGroupFrame.Controls.Add(Me.AddOPCGroup)
@@ -716,6 +807,9 @@
 		Me.OPCGroupFrame.Controls.Add(Me.GroupDeadBand)
 		Me.OPCGroupFrame.Controls.Add(Me.GroupUpdateRate)
 		Me.OPCGroupFrame.Controls.Add(Me.OPCGroupName)
+		Me.OPCGroupFrame.Controls.Add(Me.Label6)
+		Me.OPCGroupFrame.Controls.Add(Me.Label5)
+		Me.OPCGroupFrame.Controls.Add(Me.Label1)
 		Me.OPCGroupFrame.BackColor = System.Drawing.SystemColors.Control
 		Me.OPCGroupFrame.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.OPCGroupFrame.ForeColor = System.Drawing.SystemColors.ControlText
@@ -730,6 +824,7 @@
 		'Frame1
 		'
 		Me.Frame1.Controls.Add(Me.OPCNodeName)
+		Me.Frame1.Controls.Add(Me.lblOPCNodeName)
 		Me.Frame1.BackColor = System.Drawing.SystemColors.Control
 		Me.Frame1.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Frame1.ForeColor = System.Drawing.SystemColors.ControlText
@@ -745,6 +840,8 @@
 		'
 		Me.Frame2.Controls.Add(Me._OPCItemWriteButton_0)
 		Me.Frame2.Controls.Add(Me._OPCItemValueToWrite_0)
+		Me.Frame2.Controls.Add(Me.Label9)
+		Me.Frame2.Controls.Add(Me.Label4)
 		Me.Frame2.BackColor = System.Drawing.SystemColors.Control
 		Me.Frame2.Font = New System.Drawing.Font("Arial", 8!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
 		Me.Frame2.ForeColor = System.Drawing.SystemColors.ControlText
