@@ -24,13 +24,7 @@ namespace Xi.Common.Support {
 			ArrayList cValues = new ArrayList();
 			foreach (string strPart in strSubject.Split(new char[] { ';' }, StringSplitOptions.RemoveEmptyEntries)) {
 				int iEquals = strPart.IndexOf('=');
-				if (iEquals < 0) {
-					throw new ArgumentException("The subject part '" + strPart + "' has no '='.");
-				}
 				string strKey = strPart.Substring(0, iEquals).Trim().ToLowerInvariant();
-				if (!X509Name.DefaultLookup.Contains(strKey)) {
-					throw new ArgumentException("The subject part '" + strKey + "' is unknown.");
-				}
 				cOids.Add((DerObjectIdentifier)X509Name.DefaultLookup[strKey]);
 				cValues.Add(strPart.Substring(iEquals + 1).Trim());
 			}

@@ -7,10 +7,8 @@ using Xi.Common.Support;
 namespace xi_gui
 {
     /// <summary>
-    /// Holds the server's configuration file and the settings loaded from it. The file is named by
-    /// the "serverconfig" appSetting of this program's own configuration file (a relative path is
-    /// taken from the program's folder); without it, it is ServiceName + ".exe.config" beside the
-    /// program. A missing file is created by the first Save.
+    /// Holds the server's configuration file and the settings loaded from it. The file is
+    /// ServiceName + ".exe.config" beside the program. A missing file is created by the first Save.
     /// </summary>
     public sealed class CConfig
     {
@@ -41,12 +39,7 @@ namespace xi_gui
         {
             get
             {
-                string strFile = ConfigurationManager.AppSettings["serverconfig"];
-                if (String.IsNullOrEmpty(strFile))
-                {
-                    strFile = COEMInfo.Instance.ServiceName + ".exe.config";
-                }
-                return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFile);
+                return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, COEMInfo.Instance.ServiceName + ".exe.config");
             }
         }
 

@@ -17,48 +17,33 @@ namespace OPCAutomation
 {
     public class OPCServer
     {
-        private readonly OPCGroups groups;
-
-        public OPCServer()
-        {
-            groups = new OPCGroups(this);
-        }
-
-        internal string ServerName { get; private set; }
+        private readonly OPCGroups m_groups = new OPCGroups();
 
         public OPCGroups OPCGroups
         {
-            get { return groups; }
+            get { return m_groups; }
         }
 
         public void Connect(string ProgID, object Node = null)
         {
             if (string.IsNullOrEmpty(ProgID))
                 throw new COMException("No OPC server name given.", OPCErrors.E_INVALIDARG);
-            ServerName = ProgID;
         }
     }
 
     public class OPCGroups
     {
-        private readonly OPCServer server;
-
-        internal OPCGroups(OPCServer server)
-        {
-            this.server = server;
-        }
+        internal OPCGroups() { }
 
         public OPCGroup Add(object Name = null)
         {
-            if (server.ServerName == null)
-                throw new COMException("Not connected to an OPC server.", OPCErrors.E_FAIL);
             return new OPCGroup();
         }
     }
 
     public class OPCGroup
     {
-        private readonly OPCItems items = new OPCItems();
+        private readonly OPCItems m_items = new OPCItems();
 
         public int UpdateRate { get; set; }
         public float DeadBand { get; set; }
@@ -66,7 +51,7 @@ namespace OPCAutomation
 
         public OPCItems OPCItems
         {
-            get { return items; }
+            get { return m_items; }
         }
 
         public void SyncWrite(int NumItems, ref Array ServerHandles, ref Array Values, out Array Errors)
@@ -77,7 +62,7 @@ namespace OPCAutomation
                 int handle = Convert.ToInt32(ServerHandles.GetValue(i));
                 object value = Values.GetValue(i);
                 OPCItem item;
-                int error = items.TryGet(handle, out item) ? item.Store(value) : OPCErrors.E_INVALIDHANDLE;
+                int error = m_items.TryGet(handle, out item) ? item.Store(value) : OPCErrors.E_INVALIDHANDLE;
                 Console.WriteLine("OPC SyncWrite {0} (handle {1}) = {2}: {3}",
                     item == null ? "?" : item.ItemID, handle, Format(value),
                     error == 0 ? "ok" : "error 0x" + error.ToString("X8"));
@@ -96,10 +81,9 @@ namespace OPCAutomation
     public class OPCItems
     {
         private static readonly Regex Rule = new Regex(@"(?:^|\.)VT_(UI1|I1|UI2|I2|UI4|I4|R4|R8|BOOL|BSTR)(?:\[([1-9][0-9]*)\])?$");
-        private readonly Dictionary<int, OPCItem> byHandle = new Dictionary<int, OPCItem>();
+        private readonly Dictionary<int, OPCItem> m_byHandle = new Dictionary<int, OPCItem>();
 
-        public void AddItems(int NumItems, ref Array ItemIDs, ref Array ClientHandles, out Array ServerHandles,
-                             out Array Errors, object RequestedDataTypes = null, object AccessPaths = null)
+        public void AddItems(int NumItems, ref Array ItemIDs, ref Array ClientHandles, out Array ServerHandles, out Array Errors)
         {
             ServerHandles = Array.CreateInstance(typeof(int), new[] { NumItems }, new[] { 1 });
             Errors = Array.CreateInstance(typeof(int), new[] { NumItems }, new[] { 1 });
@@ -114,8 +98,8 @@ namespace OPCAutomation
                 }
                 var type = (VarEnum)Enum.Parse(typeof(VarEnum), "VT_" + match.Groups[1].Value);
                 int count = match.Groups[2].Success ? int.Parse(match.Groups[2].Value) : 0;
-                var item = new OPCItem(id, byHandle.Count + 1, type, count);
-                byHandle.Add(item.ServerHandle, item);
+                var item = new OPCItem(id, m_byHandle.Count + 1, type, count);
+                m_byHandle.Add(item.ServerHandle, item);
                 ServerHandles.SetValue(item.ServerHandle, i);
             }
         }
@@ -130,29 +114,29 @@ namespace OPCAutomation
 
         internal bool TryGet(int handle, out OPCItem item)
         {
-            return byHandle.TryGetValue(handle, out item);
+            return m_byHandle.TryGetValue(handle, out item);
         }
     }
 
     public class OPCItem
     {
-        private readonly Type elementType;
-        private readonly int count;
+        private readonly Type m_elementType;
+        private readonly int m_count;
 
         internal OPCItem(string itemID, int serverHandle, VarEnum type, int count)
         {
             ItemID = itemID;
             ServerHandle = serverHandle;
-            this.count = count;
+            m_count = count;
             CanonicalDataType = (short)(count > 0 ? (int)type | (int)VarEnum.VT_ARRAY : (int)type);
-            elementType = ClrType(type);
-            object zero = elementType == typeof(string) ? "" : Activator.CreateInstance(elementType);
+            m_elementType = ClrType(type);
+            object zero = m_elementType == typeof(string) ? "" : Activator.CreateInstance(m_elementType);
             if (count == 0)
             {
                 Value = zero;
                 return;
             }
-            var array = Array.CreateInstance(elementType, count);
+            var array = Array.CreateInstance(m_elementType, count);
             for (int i = 0; i < count; i++) array.SetValue(zero, i);
             Value = array;
         }
@@ -168,16 +152,16 @@ namespace OPCAutomation
             try
             {
                 var array = value as Array;
-                if ((array != null) != (count > 0)) return OPCErrors.E_BADTYPE;
+                if ((array != null) != (m_count > 0)) return OPCErrors.E_BADTYPE;
                 if (array == null)
                 {
-                    Value = Convert.ChangeType(value, elementType, CultureInfo.InvariantCulture);
+                    Value = Convert.ChangeType(value, m_elementType, CultureInfo.InvariantCulture);
                     return 0;
                 }
-                var stored = Array.CreateInstance(elementType, array.Length);
+                var stored = Array.CreateInstance(m_elementType, array.Length);
                 int i = 0;
                 foreach (object element in array)
-                    stored.SetValue(Convert.ChangeType(element, elementType, CultureInfo.InvariantCulture), i++);
+                    stored.SetValue(Convert.ChangeType(element, m_elementType, CultureInfo.InvariantCulture), i++);
                 Value = stored;
                 return 0;
             }
@@ -208,7 +192,6 @@ namespace OPCAutomation
     // The OPC DA error codes the stand-in answers with.
     internal static class OPCErrors
     {
-        public const int E_FAIL = unchecked((int)0x80004005);
         public const int E_INVALIDARG = unchecked((int)0x80070057);
         public const int E_INVALIDHANDLE = unchecked((int)0xC0040001);
         public const int E_BADTYPE = unchecked((int)0xC0040004);

@@ -10,7 +10,6 @@ namespace Siemens.Engineering
 {
     public enum TiaPortalMode
     {
-        WithUserInterface,
         WithoutUserInterface
     }
 

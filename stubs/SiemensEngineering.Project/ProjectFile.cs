@@ -113,7 +113,6 @@ namespace SiemensEngineering.Project
                 Name = Required(element, "Name"),
                 Items = element.Elements().Where(e => e.Name == "Item" || e.Name == "Plc").Select(e => new PfDeviceItem()
                 {
-                    Name = Required(e, "Name"),
                     Plc = (e.Name == "Plc") ? ReadPlc(e) : null
                 }).ToList()
             };
@@ -198,7 +197,6 @@ namespace SiemensEngineering.Project
 
     internal class PfDeviceItem
     {
-        public string Name;
         public PfPlc Plc;
     }
 
@@ -277,12 +275,10 @@ namespace SiemensEngineering.Project
         public const string InterfaceNamespace = "urn:openness-stand-in:SW:Interface";
 
         /// <summary>
-        /// Saves the block's export document; an existing file is not overwritten (EngineeringException).
+        /// Saves the block's export document.
         /// </summary>
         public void SaveExport(XElement document, string strPath)
         {
-            if (File.Exists(strPath))
-                throw new Siemens.Engineering.EngineeringException("The file exists", "Export of block '" + Name + "' failed", "The file '" + strPath + "' exists");
             new XDocument(document).Save(strPath);
         }
     }

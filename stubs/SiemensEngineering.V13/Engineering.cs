@@ -14,14 +14,12 @@ namespace Siemens.Engineering
 {
     public enum CloseMode
     {
-        DoNotSaveAnyChange,
-        SaveIfModified
+        DoNotSaveAnyChange
     }
 
     [Flags]
     public enum ExportOptions
     {
-        None = 0,
         WithDefaults = 1,
         WithReadOnly = 2
     }

@@ -14,7 +14,7 @@ namespace Siemens.Engineering.HW
         internal Device(PfDevice device)
         {
             Name = device.Name;
-            DeviceItems = device.Items.Select(i => (i.Plc != null) ? new ControllerTarget(i.Plc) : (IDeviceItem)new DeviceItem(i.Name)).ToList();
+            DeviceItems = device.Items.Select(i => (i.Plc != null) ? new ControllerTarget(i.Plc) : (IDeviceItem)new DeviceItem()).ToList();
         }
 
         public string Name { get; }
@@ -23,17 +23,11 @@ namespace Siemens.Engineering.HW
 
     public interface IDeviceItem
     {
-        string Name { get; }
     }
 
     public class DeviceItem : IDeviceItem
     {
-        internal DeviceItem(string name)
-        {
-            Name = name;
-        }
-
-        public string Name { get; }
+        internal DeviceItem() { }
     }
 
     public class ControllerTarget : IDeviceItem

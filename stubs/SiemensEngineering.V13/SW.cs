@@ -71,7 +71,7 @@ namespace Siemens.Engineering.SW
         internal BlockFolderBase(PfBlockGroup group)
         {
             Name = group.Name;
-            Blocks = group.Blocks.Select(b => b.IsDataBlock ? new DataBlock(b) : (IBlock)new CodeBlock(b)).ToList();
+            Blocks = group.Blocks.Select(b => b.IsDataBlock ? new DataBlock(b) : (IBlock)new CodeBlock()).ToList();
             Folders = group.Groups.Select(g => new ProgramblockUserFolder(g)).ToList();
         }
 
@@ -95,7 +95,6 @@ namespace Siemens.Engineering.SW
 
     public interface IBlock
     {
-        string Name { get; }
     }
 
     /// <summary>
@@ -103,12 +102,7 @@ namespace Siemens.Engineering.SW
     /// </summary>
     public class CodeBlock : IBlock
     {
-        internal CodeBlock(PfBlock block)
-        {
-            Name = block.Name;
-        }
-
-        public string Name { get; }
+        internal CodeBlock() { }
     }
 
     public class DataBlock : IBlock
@@ -123,8 +117,8 @@ namespace Siemens.Engineering.SW
         public string Name => m_block.Name;
 
         /// <summary>
-        /// Writes the block's SW.DataBlock document; an existing file is not overwritten
-        /// (EngineeringException). Offsets are read-only attributes, written only WithReadOnly.
+        /// Writes the block's SW.DataBlock document. Offsets are read-only attributes,
+        /// written only WithReadOnly.
         /// </summary>
         public void Export(string path, ExportOptions options)
         {

@@ -19,7 +19,6 @@ namespace Siemens.Engineering
     [Flags]
     public enum ExportOptions
     {
-        None = 0,
         WithDefaultValues = 1,
         WithReadOnly = 2
     }
@@ -40,7 +39,7 @@ namespace Siemens.Engineering
         internal Project(ProjectFile file)
         {
             List<Language> languages = file.Languages.Select(l => new Language(CultureInfo.GetCultureInfo(l))).ToList();
-            LanguageSettings = new LanguageSettings(languages, languages.First(l => l.Culture.Name == file.ReferenceLanguage));
+            LanguageSettings = new LanguageSettings(languages.First(l => l.Culture.Name == file.ReferenceLanguage));
             Devices = file.Devices.Select(d => new Device(d, languages)).ToList();
             DeviceGroups = file.DeviceGroups.Select(g => new DeviceUserGroup(g, languages)).ToList();
         }
@@ -54,13 +53,11 @@ namespace Siemens.Engineering
 
     public class LanguageSettings
     {
-        internal LanguageSettings(IList<Language> languages, Language reference)
+        internal LanguageSettings(Language reference)
         {
-            Languages = languages;
             ReferenceLanguage = reference;
         }
 
-        public IList<Language> Languages { get; }
         public Language ReferenceLanguage { get; }
     }
 

@@ -28,12 +28,9 @@ namespace Siemens.Engineering.HW
 
         internal DeviceItem(PfDeviceItem item, IList<Language> languages)
         {
-            Name = item.Name;
             if (item.Plc != null)
                 m_softwareContainer = new SoftwareContainer(new PlcSoftware(item.Plc, languages));
         }
-
-        public string Name { get; }
 
         /// <summary>
         /// The item's service of the given type, or null when it offers none (only a PLC item

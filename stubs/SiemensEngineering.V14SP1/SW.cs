@@ -136,7 +136,6 @@ namespace Siemens.Engineering.SW.Blocks
         }
 
         public string Name => m_block.Name;
-        public int Number => int.Parse(m_block.Number);
         public object Parent { get; }
     }
 
@@ -153,8 +152,8 @@ namespace Siemens.Engineering.SW.Blocks
         internal DataBlock(PfBlock block, PlcBlockGroup parent) : base(block, parent) { }
 
         /// <summary>
-        /// Writes the block's export document; an existing file is not overwritten
-        /// (EngineeringException). Offsets are read-only attributes, written only WithReadOnly.
+        /// Writes the block's export document. Offsets are read-only attributes,
+        /// written only WithReadOnly.
         /// </summary>
         public void Export(FileInfo path, ExportOptions options)
         {

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.IO;
 using System.Linq;
 using System.Threading;
@@ -37,6 +38,7 @@ namespace TIAPortalExporterUI.Tests
 
         private readonly string m_strFolder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString());
         private readonly DataViewStateContainer m_model = DataViewStateContainer.Instance;
+        private PropertyChangedEventHandler m_handler;
 
         public DataViewStateContainerTests()
         {
@@ -45,7 +47,19 @@ namespace TIAPortalExporterUI.Tests
 
         public void Dispose()
         {
+            m_model.PropertyChanged -= m_handler;
             Directory.Delete(m_strFolder, true);
+        }
+
+        /// <summary>
+        /// Records each value the model's property changes to, until the test ends.
+        /// </summary>
+        private List<string> Record(string strProperty, Func<string> value)
+        {
+            var values = new List<string>();
+            m_handler = (o, e) => { if (e.PropertyName == strProperty) values.Add(value()); };
+            m_model.PropertyChanged += m_handler;
+            return values;
         }
 
         private string WriteProject(string strExtension)
@@ -60,8 +74,7 @@ namespace TIAPortalExporterUI.Tests
         [InlineData(".ap14")]
         public void A_load_runs_the_worker_for_the_extension_and_fills_devices_tags_and_skipped_tags(string strExtension)
         {
-            var statuses = new List<string>();
-            m_model.PropertyChanged += (o, e) => { if (e.PropertyName == nameof(m_model.StatusText)) statuses.Add(m_model.StatusText); };
+            var statuses = Record(nameof(m_model.StatusText), () => m_model.StatusText);
 
             Assert.True(m_model.LoadProject(WriteProject(strExtension), 60000, CancellationToken.None));
 
@@ -106,8 +119,7 @@ namespace TIAPortalExporterUI.Tests
         {
             Assert.True(m_model.LoadProject(WriteProject(".ap14"), 60000, CancellationToken.None));
             m_model.SelectedDevice = m_model.Devices[0];
-            var summaries = new List<string>();
-            m_model.PropertyChanged += (o, e) => { if (e.PropertyName == nameof(m_model.TagsCountSummary)) summaries.Add(m_model.TagsCountSummary); };
+            var summaries = Record(nameof(m_model.TagsCountSummary), () => m_model.TagsCountSummary);
 
             m_model.CurrentTags[0].Selected = true;
             m_model.CurrentTags[2].Selected = true;

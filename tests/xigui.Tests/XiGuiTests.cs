@@ -14,7 +14,7 @@ namespace xigui.Tests
 {
     public class XiGuiTests
     {
-        static readonly string s_dir = Path.Combine(Path.GetTempPath(), "xigui-tests");
+        static readonly string s_dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString());
         static readonly string s_service = Path.Combine(s_dir, "XiServer");
         static readonly string s_helpLog = Path.Combine(s_dir, "help.log");
 
@@ -24,8 +24,8 @@ namespace xigui.Tests
         /// </summary>
         static XiGuiTests()
         {
-            if (Directory.Exists(s_dir)) Directory.Delete(s_dir, true);
             Directory.CreateDirectory(s_dir);
+            AppDomain.CurrentDomain.DomainUnload += (o, e) => Directory.Delete(s_dir, true);
             File.WriteAllText(s_service, "Stopped");
             Environment.SetEnvironmentVariable("SERVICES_DIR", s_dir);
             string viewer = Path.Combine(s_dir, "viewer.sh");
