@@ -1,11 +1,11 @@
 using System;
 using System.Collections.Generic;
-using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Xml.Serialization;
 using OpennessInterface.ViewModel;
 using OpennessInterface.ViewModel.ProgramBlock;
+using WorkerTestSupport;
 using Xunit;
 
 namespace PortalWorkerv14sp1.Tests
@@ -14,7 +14,7 @@ namespace PortalWorkerv14sp1.Tests
     /// Runs the worker as its start command does (mono PortalWorkerv14sp1.exe ...) in a folder of
     /// its own, on a project file written there.
     /// </summary>
-    public class WorkerTests : IDisposable
+    public class WorkerTests : WorkerRun
     {
         internal const string Project = @"<Project ReferenceLanguage='en-US' Languages='en-US de-DE'>
   <Device Name='Station 1'>
@@ -50,33 +50,7 @@ namespace PortalWorkerv14sp1.Tests
   </DeviceGroup>
 </Project>";
 
-        private readonly string m_dir = Path.Combine(Path.GetTempPath(), "w14-" + Guid.NewGuid().ToString("N"));
-
-        public WorkerTests()
-        {
-            Directory.CreateDirectory(m_dir);
-            File.WriteAllText(Path.Combine(m_dir, "Plant.ap14"), Project);
-        }
-
-        public void Dispose() => Directory.Delete(m_dir, true);
-
-        private string At(string name) => Path.Combine(m_dir, name);
-
-        private (int code, string output) Run(params string[] args)
-        {
-            var start = new ProcessStartInfo("mono", "\"" + Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PortalWorkerv14sp1.exe") + "\" " +
-                string.Join(" ", args.Select(a => "\"" + a + "\"")))
-            {
-                WorkingDirectory = m_dir, UseShellExecute = false, RedirectStandardOutput = true
-            };
-            start.EnvironmentVariables["MONO_IOMAP"] = "all";
-            using (var process = Process.Start(start))
-            {
-                string output = process.StandardOutput.ReadToEnd();
-                process.WaitForExit();
-                return (process.ExitCode, output);
-            }
-        }
+        public WorkerTests() : base("PortalWorkerv14sp1.exe", "Plant.ap14", Project) { }
 
         [Fact]
         public void Extract_writes_every_plc_with_its_tables_blocks_and_skipped_tags()
