@@ -273,14 +273,6 @@ namespace SiemensEngineering.Project
         }
 
         public const string InterfaceNamespace = "urn:openness-stand-in:SW:Interface";
-
-        /// <summary>
-        /// Saves the block's export document.
-        /// </summary>
-        public void SaveExport(XElement document, string strPath)
-        {
-            new XDocument(document).Save(strPath);
-        }
     }
 
     internal class PfMember

@@ -122,7 +122,7 @@ namespace Siemens.Engineering.SW
         /// </summary>
         public void Export(string path, ExportOptions options)
         {
-            m_block.SaveExport(
+            new XDocument(
                 new XElement("Document",
                     new XElement("SW.DataBlock", new XAttribute("ID", "0"),
                         new XElement("AttributeList",
@@ -130,8 +130,7 @@ namespace Siemens.Engineering.SW
                             (m_block.InstanceOf != null) ? new XElement("InstanceOfName", m_block.InstanceOf) : null,
                             m_block.InterfaceElement((options & ExportOptions.WithReadOnly) != 0),
                             new XElement("Name", m_block.Name),
-                            new XElement("Number", m_block.Number)))),
-                path);
+                            new XElement("Number", m_block.Number))))).Save(path);
         }
     }
 }

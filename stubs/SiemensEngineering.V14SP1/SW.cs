@@ -157,15 +157,14 @@ namespace Siemens.Engineering.SW.Blocks
         /// </summary>
         public void Export(FileInfo path, ExportOptions options)
         {
-            m_block.SaveExport(
+            new XDocument(
                 new XElement("Document",
                     new XElement("SW.Blocks." + m_block.Type, new XAttribute("ID", "0"),
                         new XElement("AttributeList",
                             m_block.InterfaceElement((options & ExportOptions.WithReadOnly) != 0),
                             (m_block.InstanceOf != null) ? new XElement("InstanceOfName", m_block.InstanceOf) : null,
                             new XElement("Name", m_block.Name),
-                            new XElement("Number", m_block.Number)))),
-                path.FullName);
+                            new XElement("Number", m_block.Number))))).Save(path.FullName);
         }
     }
 
