@@ -49,7 +49,7 @@ namespace PortalWorkerv13
             //
             // Get description
             // Culture-sensitive
-            var descriptions = xmlElement.Descendants(nmspce + "MultiLanguageText");
+            var descriptions = xmlElement.Elements(nmspce + "Comment").Elements(nmspce + "MultiLanguageText");
             // Only the comment text whose Lang equals the current culture name is kept, so a
             // project commented in another language yields empty descriptions.
             if (descriptions.Count() > 0)

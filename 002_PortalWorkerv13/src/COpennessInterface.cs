@@ -321,8 +321,10 @@ namespace PortalWorkerv13
                 {
                     Diags.WriteDiags("Exception thrown in ParseTagTable:" + e.Message, Diags.DiagCategory.All);
                     // The exception message is parsed as an error code; a message that is not an
-                    // integer throws again and escapes this loop.
-                    tTableView.AddSkippedTag(tag.Name, Convert.ToInt32(e.Message));
+                    // integer records the tag with code 0.
+                    int nCode;
+                    int.TryParse(e.Message, out nCode);
+                    tTableView.AddSkippedTag(tag.Name, nCode);
                 }
             }
 

@@ -122,6 +122,10 @@ namespace PortalWorkerv13
                     //
                     // Call the client interface
                     int iReturn = clientInterface.WriteData(devices, exParams.OutputFile);
+                    if (iReturn != 0)
+                    {
+                        eStatus = eExtractorStatus.INVALID_CLIENT;
+                    }
 
                     Diags.WriteDiags("Exit clientInterface.WriteData, return code is " + iReturn, Diags.DiagCategory.StackTrace);
 
@@ -135,6 +139,7 @@ namespace PortalWorkerv13
                     if (!bSuccess)
                     {
                         Diags.WriteDiags("clientInterface.WriteStatus failed", Diags.DiagCategory.All);
+                        eStatus = eExtractorStatus.INVALID_CLIENT;
                     }
                 }
             }
@@ -172,7 +177,7 @@ namespace PortalWorkerv13
             catch (Exception e)
             {
                 Diags.WriteDiags("Other Exception: " + e.Message, Diags.DiagCategory.All);
-                clientInterface.WriteStatus(messageType.ERROR, e.Message);
+                clientInterface?.WriteStatus(messageType.ERROR, e.Message);
                 eStatus = eExtractorStatus.OTHER_FAILURE;
             }
             finally

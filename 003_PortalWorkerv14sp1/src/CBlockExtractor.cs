@@ -43,7 +43,7 @@ namespace PortalWorkerv14sp1
             tag.Name = xmlElement.Attribute("Name").Value.Replace('.', '-');
             tag.DataType = xmlElement.Attribute("Datatype").Value;
 
-            IEnumerable<XElement> xmlDescriptions = xmlElement.Descendants(nmspce + "MultiLanguageText");
+            IEnumerable<XElement> xmlDescriptions = xmlElement.Elements(nmspce + "Comment").Elements(nmspce + "MultiLanguageText");
             if (xmlDescriptions.Count() > 0)
             {
                 // Only the text in the reference culture is taken; any element without a Lang

@@ -277,9 +277,10 @@ namespace PortalWorkerv14sp1
                 catch (Exception e)
                 {
                     Diags.WriteDiags("Exception thrown in ParseTagTable, skipping tag: Reason=" + e.Message, Diags.DiagCategory.All);
-                    // Convert.ToInt32 throws on any non-numeric message, and a throw here leaves
-                    // the catch block and ends the table walk.
-                    tTableView.AddSkippedTag(tag.Name, Convert.ToInt32(e.Message));   // record skipped tags for logging
+                    // The message is the error code; a non-numeric message records code 0.
+                    int nCode;
+                    Int32.TryParse(e.Message, out nCode);
+                    tTableView.AddSkippedTag(tag.Name, nCode);   // record skipped tags for logging
                 }
             }
             Diags.WriteDiags("Exit ParseTagTable", Diags.DiagCategory.StackTrace);

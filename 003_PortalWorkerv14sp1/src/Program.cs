@@ -98,8 +98,12 @@ namespace PortalWorkerv14sp1
                     IList devices = new List<CDeviceItemView>();
                     opennessInterface.GetDevices(devices, clientInterface);
                     Diags.WriteDiags("Enter clientInterface.WriteData, output file = " + cmdLine.OutputFile, Diags.DiagCategory.StackTrace);
-                    // The data write result is only logged; the exit status does not depend on it.
+                    // A data write that fails ends in INVALID_CLIENT, as an unwritable output does.
                     int nRc = clientInterface.WriteData(devices, cmdLine.OutputFile);
+                    if (nRc != 0)
+                    {
+                        rc = eExtractorStatus.INVALID_CLIENT;
+                    }
                     Diags.WriteDiags("Exit clientInterface.WriteData, return code is " + nRc, Diags.DiagCategory.StackTrace);
                     Diags.WriteDiags("Enter clientInterface.WriteStatus", Diags.DiagCategory.StackTrace);
                     bool res = clientInterface.WriteStatus(messageType.COMPLETE, Path.GetFileNameWithoutExtension(cmdLine.InputFile)); 
@@ -108,6 +112,7 @@ namespace PortalWorkerv14sp1
                     if (!res)
                     {
                         Diags.WriteDiags("clientInterface.WriteStatus failed", Diags.DiagCategory.All);
+                        rc = eExtractorStatus.INVALID_CLIENT;
                     }
                 }
             }
@@ -145,7 +150,7 @@ namespace PortalWorkerv14sp1
             catch (Exception exc)
             {
                 Diags.WriteDiags("Other Exception: " + exc.Message, Diags.DiagCategory.All);
-                clientInterface.WriteStatus(messageType.ERROR, exc.Message);
+                clientInterface?.WriteStatus(messageType.ERROR, exc.Message);
                 rc = eExtractorStatus.OTHER_FAILURE;   // return the status to caller
             }
             finally

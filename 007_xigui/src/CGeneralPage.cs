@@ -183,14 +183,14 @@ namespace xi_gui
         {
             /// <summary>
             /// Grid-facing copy of the settings. Ports are kept as text so the grid can edit them.
-            /// The defaults are 50000, 50001 and 50002, and each port setter keeps the three
-            /// distinct.
+            /// They start unset, so the ports OnReset loads are compared only with each other,
+            /// and each port setter keeps the three distinct.
             /// </summary>
-            private string m_strTCPPort = "50000";
+            private string m_strTCPPort;
             private string m_strBasicHttpSecurity = string.Empty;
             private string m_strWsHttpSecurity = string.Empty;
-            private string m_strHTTPPort = "50001";
-            private string m_strHTTPSPort = "50002";
+            private string m_strHTTPPort;
+            private string m_strHTTPSPort;
 
             //=========================================================================
             private const string c_strGeneral = "General";
@@ -262,11 +262,9 @@ namespace xi_gui
                         return;
                     }
 
-                    // Distinctness is checked against the ports held at this moment. OnReset
-                    // assigns TCP, then HTTP, then HTTPS, so a loaded TCP port is compared with
-                    // the HTTP and HTTPS defaults. Loading TCP 50001 is refused because HTTP still
-                    // holds 50001.
-                    if (String.Compare(value, HTTPPort) == 0 || String.Compare(value, HTTPSPort) == 0 )
+                    // Distinctness is checked by number against the ports held at this moment;
+                    // OnReset assigns TCP, then HTTP, then HTTPS, so one not yet loaded is unset.
+                    if (Convert.ToUInt32(value) == Convert.ToUInt32(HTTPPort) || Convert.ToUInt32(value) == Convert.ToUInt32(HTTPSPort))
                     {
                         MessageBox.Show("The TCP, Basic Http, and Ws Http ports must be unqiue. Please make the TCP port unique.");
                         return;
@@ -391,7 +389,7 @@ namespace xi_gui
 
                     // The discovery URL in service_info is built from the applied HttpPort, not
                     // from this grid value.
-                    if (String.Compare(value, TCPPort) == 0 || String.Compare(value, HTTPSPort) == 0)
+                    if (Convert.ToUInt32(value) == Convert.ToUInt32(TCPPort) || Convert.ToUInt32(value) == Convert.ToUInt32(HTTPSPort))
                     {
                         MessageBox.Show("The TCP, Basic Http, and Ws Http ports must be unqiue. Please make the HTTP port unique.");
                         return;
@@ -419,7 +417,7 @@ namespace xi_gui
                         return;
                     }
 
-                    if (String.Compare(value, TCPPort) == 0 || String.Compare(value, HTTPPort) == 0)
+                    if (Convert.ToUInt32(value) == Convert.ToUInt32(TCPPort) || Convert.ToUInt32(value) == Convert.ToUInt32(HTTPPort))
                     {
                         MessageBox.Show("The TCP, Basic Http, and Ws Http ports must be unqiue. Please make the HTTPS port unique.");
                         return;
@@ -569,6 +567,11 @@ namespace xi_gui
             {
                 components.Dispose();
             }
+            if (disposing)
+            {
+                m_cTimer.Dispose();
+                m_cParent.KeyDown -= new KeyEventHandler(form_KeyDown);
+            }
             base.Dispose(disposing);
         }
 
@@ -605,8 +608,8 @@ namespace xi_gui
             CConfig.Instance.AppConfig.IsTCP = cControls.TCP;
             CConfig.Instance.AppConfig.IsBasicHttp = cControls.BasicHTTP;
             CConfig.Instance.AppConfig.IsWsHttp = cControls.WsHTTP;
-            // The port setters store only text that passed _IsPort, and OnReset loads uint text,
-            // so these conversions get numeric text.
+            // The port setters store only text that passed _IsPort; a port refused while OnReset
+            // loaded it stays unset, converts to 0 and so takes AppConfig's default.
             CConfig.Instance.AppConfig.TCPPort = Convert.ToUInt32(cControls.TCPPort);
             CConfig.Instance.AppConfig.HttpPort = Convert.ToUInt32(cControls.HTTPPort);
             CConfig.Instance.AppConfig.HttpsPort = Convert.ToUInt32(cControls.HTTPSPort);
@@ -797,7 +800,7 @@ namespace xi_gui
             {
                 //----------------------------------------------------------------------
                 // Check the cursor is over the tree
-                if (propertygrid.RectangleToScreen(ClientRectangle).Contains(Cursor.Position) == false)
+                if (propertygrid.RectangleToScreen(propertygrid.ClientRectangle).Contains(Cursor.Position) == false)
                     return;
 
                 GridItem cGridItem = propertygrid.SelectedGridItem;

@@ -16,7 +16,8 @@ namespace PortalWorkerv13.Tests
     <Member Name='a.b\c' Datatype='Int'><AttributeList><IntegerAttribute Name='Offset'>8</IntegerAttribute></AttributeList>
       <Comment><MultiLanguageText Lang='en-US'>english</MultiLanguageText><MultiLanguageText Lang='de-DE'>deutsch</MultiLanguageText></Comment></Member>
     <Member Name='S' Datatype='Struct'><AttributeList><IntegerAttribute Name='Offset'>24</IntegerAttribute></AttributeList>
-      <Member Name='x' Datatype='Bool'><AttributeList><IntegerAttribute Name='Offset'>2</IntegerAttribute></AttributeList></Member>
+      <Member Name='x' Datatype='Bool'><AttributeList><IntegerAttribute Name='Offset'>2</IntegerAttribute></AttributeList>
+        <Comment><MultiLanguageText Lang='de-DE'>bit</MultiLanguageText></Comment></Member>
       <Sections><Section Name='None'><Member Name='u' Datatype='Word' /></Section></Sections>
     </Member></Section></Sections></Interface>
   <Name>DB.One</Name><Number>9</Number></AttributeList></SW.DataBlock></Document>";
@@ -50,6 +51,8 @@ namespace PortalWorkerv13.Tests
             Assert.Equal(("DB-One.a-b-c", "Static", "Int", "deutsch", 8u), (first.Name, first.Section, first.DataType, first.Description, first.Offset));
             var s = Assert.IsType<CProgramBlockCollectorTag>(view.Tags[1]);
             Assert.Equal(new[] { "DB-One.S.x", "DB-One.S.u" }, s.Tags.Select(t => t.Name));
+            // A struct without a comment of its own does not take its member's.
+            Assert.Equal(("", "bit"), (s.Description, s.Tags[0].Description));
             Assert.All(s.Tags, t => Assert.Equal(("DB-One.S", 24u), (t.MemberOf, t.ParentOffset)));
             Assert.Equal((2u, 0u, "None"), (s.Tags[0].Offset, s.Tags[1].Offset, s.Tags[1].Section));
         }

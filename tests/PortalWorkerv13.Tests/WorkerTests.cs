@@ -25,7 +25,7 @@ namespace PortalWorkerv13.Tests
           <Tag Name='Start' DataType='Bool' Address='%I0.0'><Comment Lang='de-DE'>Starttaste</Comment><Comment Lang='en-US'>Start button</Comment></Tag>
         </TagTable>
         <Group Name='Line 1'>
-          <TagTable Name='Pumps'><Tag Name='Pump.Run' DataType='Bool' Address='%Q0.1' /><Tag Name='Lost' DataType='Int' Address='%MW4' Error='7' /></TagTable>
+          <TagTable Name='Pumps'><Tag Name='Pump.Run' DataType='Bool' Address='%Q0.1' /><Tag Name='Lost' DataType='Int' Address='%MW4' Error='7' /><Tag Name='Locked' DataType='Int' Address='%MW6' Error='Access denied' /></TagTable>
           <Group Name='Valves'><TagTable Name='Inlet'><Tag Name='V1' DataType='Word' Address='%MW20' /></TagTable></Group>
         </Group>
       </TagTables>
@@ -72,7 +72,7 @@ namespace PortalWorkerv13.Tests
             var start = plc.TagTables[0].Tags.Single();
             Assert.Equal(("Start", "%I0.0", "Bool", "Start button"), (start.Name, start.Address, start.DataType, start.Description));
             Assert.Equal("PLC_Tags.Line_1.Pumps.Pump-Run", plc.TagTables[1].Tags.Single().Name);
-            Assert.Equal(("Lost", 7), (plc.TagTables[1].SkippedTags[0].Name, plc.TagTables[1].SkippedTags[0].Code));
+            Assert.Equal(new[] { ("Lost", 7), ("Locked", 0) }, plc.TagTables[1].SkippedTags.Select(t => (t.Name, t.Code)));
             Assert.Equal("PLC_Tags.Line_1.Valves.Inlet.V1", plc.TagTables[2].Tags.Single().Name);
 
             // A root block takes the name from its export; a block in a folder the folder path.
@@ -98,6 +98,9 @@ namespace PortalWorkerv13.Tests
             (code, output) = Run("-input", At("Plant.ap13"), "-output", At("no/dir/out.xml"));
             Assert.Equal(1, code);   // INVALID_CLIENT
             Assert.Equal("", output);
+
+            // A full disk: the output opens, but writing the devices fails.
+            Assert.Equal(1, Run("-input", At("Plant.ap13"), "-output", "/dev/full").code);
         }
 
         [Fact]

@@ -28,7 +28,8 @@ namespace PortalWorkerv14sp1.Tests
   <Member Name='a.b' Datatype='Int'><AttributeList><IntegerAttribute Name='Offset'>16</IntegerAttribute></AttributeList>
     <Comment><MultiLanguageText Lang='en-US'>english</MultiLanguageText><MultiLanguageText Lang='de-DE'>deutsch</MultiLanguageText></Comment></Member>
   <Member Name='S' Datatype='Struct'><AttributeList><IntegerAttribute Name='Offset'>32</IntegerAttribute></AttributeList>
-    <Member Name='x' Datatype='Bool'><AttributeList><IntegerAttribute Name='Offset'>1</IntegerAttribute></AttributeList></Member>
+    <Member Name='x' Datatype='Bool'><AttributeList><IntegerAttribute Name='Offset'>1</IntegerAttribute></AttributeList>
+      <Comment><MultiLanguageText Lang='de-DE'>bit</MultiLanguageText></Comment></Member>
     <Sections><Section Name='None'><Member Name='u' Datatype='Word' /></Section></Sections>
   </Member></Section></Sections></Interface>";
 
@@ -46,6 +47,7 @@ namespace PortalWorkerv14sp1.Tests
             var s = Assert.IsType<CProgramBlockCollectorTag>(view.Tags[1]);
             Assert.Equal(("DB_A.S", 32u, ""), (s.Name, s.Offset, s.Description));
             Assert.Equal(new[] { "DB_A.S.x", "DB_A.S.u" }, s.Tags.Select(t => t.Name));
+            Assert.Equal("bit", s.Tags[0].Description);
             Assert.All(s.Tags, t => Assert.Equal(("DB_A.S", 32u), (t.MemberOf, t.ParentOffset)));
             Assert.Equal((1u, "Input"), (s.Tags[0].Offset, s.Tags[0].Section));
             Assert.Equal((0u, "None"), (s.Tags[1].Offset, s.Tags[1].Section));

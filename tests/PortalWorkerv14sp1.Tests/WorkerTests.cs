@@ -28,6 +28,7 @@ namespace PortalWorkerv14sp1.Tests
           <TagTable Name='Pumps'>
             <Tag Name='Pump.Run' DataType='Bool' Address='%Q0.1' />
             <Tag Name='Lost' DataType='Int' Address='%MW4' Error='1005' />
+            <Tag Name='Locked' DataType='Int' Address='%MW6' Error='Access denied' />
           </TagTable>
         </Group>
       </TagTables>
@@ -72,8 +73,7 @@ namespace PortalWorkerv14sp1.Tests
             var start = plc.TagTables[0].Tags.Single();
             Assert.Equal(("Start", "%I0.0", "Bool", "Start button"), (start.Name, start.Address, start.DataType, start.Description));
             Assert.Equal("PLC_tags.Line_1.Pumps.Pump-Run", plc.TagTables[1].Tags.Single().Name);
-            var skipped = plc.TagTables[1].SkippedTags.Single();
-            Assert.Equal(("Lost", 1005), (skipped.Name, skipped.Code));
+            Assert.Equal(new[] { ("Lost", 1005), ("Locked", 0) }, plc.TagTables[1].SkippedTags.Select(t => (t.Name, t.Code)));
 
             var block = plc.Datablocks.Single();
             Assert.Equal(("Program_blocks.Area_1.Conveyor", "3"), (block.Name, block.Number));
@@ -110,6 +110,9 @@ namespace PortalWorkerv14sp1.Tests
             (code, output) = Run("-input", At("Plant.ap14"), "-output", At("no/such/dir/out.xml"));
             Assert.Equal(1, code);   // INVALID_CLIENT
             Assert.Equal("", output);
+
+            // A full disk: the output opens, but writing the devices fails.
+            Assert.Equal(1, Run("-input", At("Plant.ap14"), "-output", "/dev/full").code);
 
             (code, output) = Run("-input", At("Plant.ap14"), "-output", "relative.xml", "-standalone");
             Assert.Equal(1, code);

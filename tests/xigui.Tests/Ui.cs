@@ -66,7 +66,7 @@ namespace xigui.Tests
             timer.Tick += (s, e) =>
             {
                 if (next < steps.Length && steps[next]()) next++;
-                else if (DateTime.Now > end && Application.OpenForms.Count > 1) Top().Close();
+                else if (DateTime.Now > end && Application.OpenForms.Count > 0) Top().Close();
             };
             timer.Start();
             try { act(); }

@@ -39,13 +39,16 @@ namespace xigui.Tests
         [Fact]
         public void Start_opens_the_general_and_certificates_pages_loaded_from_the_servers_configuration_file()
         {
-            WriteConfig("enablebasichttp=True", "basichttplevel=None", "httpport=8081", "tcpport=50000");
-            using (var dlg = Open())
+            // The ports are ones the grid could hold as well, in another order; no message stops the start.
+            WriteConfig("enablebasichttp=True", "basichttplevel=None", "httpport=50000", "tcpport=50001");
+            CMainDlg opened = null;
+            Modal(() => opened = Open());
+            using (var dlg = opened)
             {
                 Assert.Equal(new[] { "General", "Certificates" }, Find<TabControl>(dlg, "pages").TabPages.Cast<TabPage>().Select(t => t.Text));
                 var grid = Grid(dlg);
-                Assert.Equal("8081", Get(grid, "HTTPPort"));
-                Assert.Equal("50000", Get(grid, "TCPPort"));
+                Assert.Equal("50000", Get(grid, "HTTPPort"));
+                Assert.Equal("50001", Get(grid, "TCPPort"));
                 Assert.Equal(true, Get(grid, "BasicHTTP"));
                 Assert.Equal("None", Get(grid, "BasicHTTPSecurity"));
                 Assert.False(Find<Button>(dlg, "apply").Enabled);
