@@ -7,11 +7,6 @@ namespace Simple_VS2008_VB_.NET_OPC_Example
     // the control fields, the constructor and Dispose.
     public partial class SimpleOPCInterface
     {
-        // The ten item rows; the designer also takes it as a tab index.
-        private const int NUMITEMS = 10;
-        // NUMITEMS + 1: the tab index between Label5 (10) and Label6 (12), and the top of Quit.
-        private const int ACTUAL_ARRAY_SIZE = NUMITEMS + 1;
-
         private System.ComponentModel.IContainer components;
         private System.Windows.Forms.Button AddOPCGroup;
         private System.Windows.Forms.ListBox AvailableOPCServerList;

@@ -1439,7 +1439,7 @@ namespace Simple_VS2008_VB_.NET_OPC_Example
             this.GroupUpdateRate.Name = "GroupUpdateRate";
             this.GroupUpdateRate.RightToLeft = System.Windows.Forms.RightToLeft.No;
             this.GroupUpdateRate.Size = new System.Drawing.Size(113, 19);
-            this.GroupUpdateRate.TabIndex = ACTUAL_ARRAY_SIZE;
+            this.GroupUpdateRate.TabIndex = 11;
             this.GroupUpdateRate.Text = "1000";
             this.ToolTip1.SetToolTip(this.GroupUpdateRate,
                                      "Enter how often you want the the server to refresh items in this group, this can be changed at any time");
@@ -1633,7 +1633,7 @@ namespace Simple_VS2008_VB_.NET_OPC_Example
             this.Label5.Name = "Label5";
             this.Label5.RightToLeft = System.Windows.Forms.RightToLeft.No;
             this.Label5.Size = new System.Drawing.Size(96, 17);
-            this.Label5.TabIndex = NUMITEMS;
+            this.Label5.TabIndex = 10;
             this.Label5.Text = "Update Rate (ms.)";
             //
             //Label1
@@ -1656,7 +1656,7 @@ namespace Simple_VS2008_VB_.NET_OPC_Example
             this.ExitExample.Cursor = System.Windows.Forms.Cursors.Default;
             this.ExitExample.Font = new System.Drawing.Font("Arial", 13.5f, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
             this.ExitExample.ForeColor = System.Drawing.SystemColors.ControlText;
-            this.ExitExample.Location = new System.Drawing.Point(628, ACTUAL_ARRAY_SIZE);
+            this.ExitExample.Location = new System.Drawing.Point(628, 11);
             this.ExitExample.Name = "ExitExample";
             this.ExitExample.RightToLeft = System.Windows.Forms.RightToLeft.No;
             this.ExitExample.Size = new System.Drawing.Size(57, 26);

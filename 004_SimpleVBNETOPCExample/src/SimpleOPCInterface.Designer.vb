@@ -657,7 +657,7 @@
 		Me.GroupUpdateRate.Name = "GroupUpdateRate"
 		Me.GroupUpdateRate.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.GroupUpdateRate.Size = New System.Drawing.Size(113, 19)
-		Me.GroupUpdateRate.TabIndex = NUMITEMS + 1
+		Me.GroupUpdateRate.TabIndex = 11
 		Me.GroupUpdateRate.Text = "1000"
 		'
 		'OPCGroupName
@@ -744,7 +744,7 @@
 		Me.Label5.Name = "Label5"
 		Me.Label5.RightToLeft = System.Windows.Forms.RightToLeft.No
 		Me.Label5.Size = New System.Drawing.Size(96, 17)
-		Me.Label5.TabIndex = NUMITEMS
+		Me.Label5.TabIndex = 10
 		Me.Label5.Text = "Update Rate (ms.)"
 		'
 		'Label1

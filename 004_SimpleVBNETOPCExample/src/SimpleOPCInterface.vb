@@ -93,7 +93,7 @@ Partial Public Class SimpleOPCInterface
 					Case VarEnum.VT_BOOL
 						AnArray(i) = System.Convert.ToBoolean(Mid(wrTxt, pos1, pos2 - pos1))
 					Case VarEnum.VT_BSTR
-						AnArray(i) = System.Convert.ToString(Mid(wrTxt, pos1, pos2 - pos1))
+						AnArray(i) = Mid(wrTxt, pos1, pos2 - pos1)
 					Case Else
 						MsgBox("Write Value Unknown data type", MsgBoxStyle.Exclamation)
 						LoadArray = False
@@ -177,9 +177,9 @@ Partial Public Class SimpleOPCInterface
 				opcItem = ConnectedGroup.OPCItems.GetOPCItem(ItemServerHandles(WriteIndex))
 				
 				CanonicalDataType = opcItem.CanonicalDataType
-				' 8192 is the VT_ARRAY flag. For example, 8196 (array of VT_R4) becomes 4. Any
+				' VT_ARRAY (8192) is the array flag. For example, 8196 (array of VT_R4) becomes 4. Any
 				' other flag bits are left in place, and that value then falls to Case Else below.
-				If CanonicalDataType > 8192 Then CanonicalDataType = CanonicalDataType - 8192 'If Array, Strip array flag bit to get base type
+				If CanonicalDataType > VarEnum.VT_ARRAY Then CanonicalDataType = CanonicalDataType - VarEnum.VT_ARRAY 'If Array, Strip array flag bit to get base type
 				
 				Select Case CanonicalDataType
 					Case VarEnum.VT_UI1

@@ -128,7 +128,7 @@ namespace OPCAutomation
             ItemID = itemID;
             ServerHandle = serverHandle;
             m_count = count;
-            CanonicalDataType = (short)(count > 0 ? (int)type | (int)VarEnum.VT_ARRAY : (int)type);
+            CanonicalDataType = (short)(count > 0 ? type | VarEnum.VT_ARRAY : type);
             m_elementType = ClrType(type);
             object zero = m_elementType == typeof(string) ? "" : Activator.CreateInstance(m_elementType);
             if (count == 0)
