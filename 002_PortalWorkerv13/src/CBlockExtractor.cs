@@ -199,14 +199,14 @@ namespace PortalWorkerv13
                 {
                     // The interface section uses its own default XML namespace, taken from its
                     // first descendant; an empty Interface element throws here.
-                    var strNamespace = xInterface.Descendants().FirstOrDefault().GetDefaultNamespace();
+                    var nmspce = xInterface.Descendants().FirstOrDefault().GetDefaultNamespace();
                     //
                     // Each time through this loop is another tag in the tag table
-                    var members = xInterface.Element(strNamespace + "Sections").Elements(strNamespace + "Section").Elements(strNamespace + "Member");
+                    var members = xInterface.Element(nmspce + "Sections").Elements(nmspce + "Section").Elements(nmspce + "Member");
                     
                     foreach(var xmlMember in members)
                     {
-                        var tProgramBlockTag = GetTag(tBlockView.Name, strNamespace, xmlMember);
+                        var tProgramBlockTag = GetTag(tBlockView.Name, nmspce, xmlMember);
 
                         if (Diags.Initialized())
                         {

@@ -348,33 +348,32 @@ namespace PortalWorkerv13
             else
             {
                 string strCurrentDir = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location);
-                char slash = Path.DirectorySeparatorChar;
-                strPath = strCurrentDir + slash;
+                strPath = strCurrentDir + Path.DirectorySeparatorChar;
             }
 
             // The block name becomes the file name, so two blocks with the same name in different
             // folders reuse one file in turn.
             string strFile = strPath + dataBlock.Name + ".xml";
             bool bSuccess = true;
-            // leg records how far the export got, so the diagnostic names the failing step: 1
-            // check, 2 delete, 4 export.
-            int leg = 0;
+            // nErrorLocation records how far the export got, so the diagnostic names the failing
+            // step: 1 check, 2 delete, 4 export.
+            int nErrorLocation = 0;
 
             try
             {
-                leg = 1;
+                nErrorLocation = 1;
                 if (File.Exists(strFile))
                 {
-                    leg = 2;
+                    nErrorLocation = 2;
                     File.Delete(strFile);
                 }
 
-                leg = 4;
+                nErrorLocation = 4;
                 dataBlock.Export(strFile, Siemens.Engineering.ExportOptions.WithDefaults | Siemens.Engineering.ExportOptions.WithReadOnly);
             }
             catch (Exception)
             {
-                Diags.WriteDiags("Exception thrown in ParseDataBlock (code location " + leg.ToString() + "), path = " + strFile, Diags.DiagCategory.All);
+                Diags.WriteDiags("Exception thrown in ParseDataBlock (code location " + nErrorLocation.ToString() + "), path = " + strFile, Diags.DiagCategory.All);
                 // A failed export leaves tBlockView without tags, and the block is still added by
                 // the caller.
                 bSuccess = false;
@@ -468,10 +467,10 @@ namespace PortalWorkerv13
             foreach (Siemens.Engineering.HW.IDeviceItem deviceItem in device.DeviceItems)
             {
                 m_clientInterface.WriteStatus(messageType.DEVICE, device.Name);
-                Siemens.Engineering.HW.ControllerTarget tt = deviceItem as Siemens.Engineering.HW.ControllerTarget;
-                if (tt != null)
+                Siemens.Engineering.HW.ControllerTarget controllerTarget = deviceItem as Siemens.Engineering.HW.ControllerTarget;
+                if (controllerTarget != null)
                 {
-                    return tt;
+                    return controllerTarget;
                 }
             }
 

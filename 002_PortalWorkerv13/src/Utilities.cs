@@ -50,18 +50,18 @@ namespace PortalWorkerv13
 
             //
             // Go and get our list of paths we support
-            var objExtensions = Assembly.GetExecutingAssembly().GetCustomAttributes(typeof(CExtractorAttribute));
-            foreach(CExtractorAttribute ce in objExtensions)
+            var attrs = Assembly.GetExecutingAssembly().GetCustomAttributes(typeof(CExtractorAttribute));
+            foreach(CExtractorAttribute attr in attrs)
             {
                 //
                 // If no resolve hint supplied we search all attributes - otherwise .09 .10 .11 will all resolve against .11
-                if(string.IsNullOrEmpty(m_strResolveHint) || (string.Compare(m_strResolveHint,ce.SupportedExtension) == 0))
+                if(string.IsNullOrEmpty(m_strResolveHint) || (string.Compare(m_strResolveHint,attr.SupportedExtension) == 0))
                 {
-                    if(ce.LibrarySearchPath != null)
+                    if(attr.LibrarySearchPath != null)
                     {
                         //
                         // Normalize the path
-                        string strPath = Path.GetFullPath(Path.Combine(ce.LibrarySearchPath,strFilename));
+                        string strPath = Path.GetFullPath(Path.Combine(attr.LibrarySearchPath,strFilename));
                         if(File.Exists(strPath))
                         {
                             // The first existing file wins, so attribute order decides which

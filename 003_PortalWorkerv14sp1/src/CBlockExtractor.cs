@@ -24,13 +24,13 @@ namespace PortalWorkerv14sp1
         {
             Diags.WriteDiags("Enter GetTag", Diags.DiagCategory.StackTrace);
 
-            IEnumerable<XElement> sectionMemberElements = xmlElement.Elements(nmspce + "Member");
+            IEnumerable<XElement> directMemberElements = xmlElement.Elements(nmspce + "Member");
             // Members can sit directly under a Member or inside its own Sections/Section, so both
             // places are gathered before deciding the tag kind.
             IEnumerable<XElement> subMemberElements = xmlElement.Elements(nmspce + "Sections").Elements(nmspce + "Section").Elements(nmspce + "Member");
 
             // Concat both the above collections providing enumerables in order to parse all the sub-elements
-            IEnumerable<XElement> allSubMemberElements = sectionMemberElements.Concat(subMemberElements);
+            IEnumerable<XElement> allSubMemberElements = directMemberElements.Concat(subMemberElements);
 
             // May or may not contain members...
             CProgramBlockTag tag = (allSubMemberElements.Any()) ? new CProgramBlockCollectorTag() : new CProgramBlockTag();
@@ -48,11 +48,11 @@ namespace PortalWorkerv14sp1
             {
                 // Only the text in the reference culture is taken; any element without a Lang
                 // attribute makes this lookup throw.
-                XElement xmlEnglishDescription = xmlDescriptions.FirstOrDefault(a => a.Attribute("Lang").Value == refCulture);
+                XElement xmlDescription = xmlDescriptions.FirstOrDefault(a => a.Attribute("Lang").Value == refCulture);
 
-                if (xmlEnglishDescription != null)
+                if (xmlDescription != null)
                 {
-                    tag.Description = xmlEnglishDescription.Value;
+                    tag.Description = xmlDescription.Value;
                 }
                 else
                 {
@@ -83,7 +83,7 @@ namespace PortalWorkerv14sp1
                 tag.Name = parentName + "." + tag.Name;
             }
 
-            CProgramBlockCollectorTag cSectionMemberElement = (tag as CProgramBlockCollectorTag);
+            CProgramBlockCollectorTag tagCollector = (tag as CProgramBlockCollectorTag);
 
             // Same way as above, the next call is also to GetTag but uses the above concated collections.
             // The if statement is there just to be safe, should not happen that we are here and the section member element collections are types of CProgramBlockCollectorTag or not.
@@ -91,15 +91,15 @@ namespace PortalWorkerv14sp1
             {
                 // Holds for every child, because a tag with sub-members is always created as a
                 // collector tag above.
-                if (cSectionMemberElement != null)
+                if (tagCollector != null)
                 {
                     // Recursion depth follows the nesting of structures in the block interface.
                     CProgramBlockTag childTag = GetTag(tag.Name, nmspce, element, refCulture);
-                    childTag.MemberOf = cSectionMemberElement.Name;
+                    childTag.MemberOf = tagCollector.Name;
                     // Each child records the offset of its direct parent, read after the parent's
                     // own offset is set.
                     childTag.ParentOffset = tag.Offset;
-                    cSectionMemberElement.Tags.Add(childTag);
+                    tagCollector.Tags.Add(childTag);
                 }
             }
             Diags.WriteDiags("Exit GetTag", Diags.DiagCategory.StackTrace);
@@ -124,32 +124,32 @@ namespace PortalWorkerv14sp1
 
             // first get SW.Blocks.InstanceDB from the first config element
             // There is not way to handle the fact that some items may have SW.Blocks.GlobalDB, so if InstanceDB is not found, re-try using GlobalDB
-            XElement sWBlocksInstanceDB = xDoc.Descendants("SW.Blocks.InstanceDB").FirstOrDefault();
-            if (sWBlocksInstanceDB == null)
+            XElement xDataBlock = xDoc.Descendants("SW.Blocks.InstanceDB").FirstOrDefault();
+            if (xDataBlock == null)
             {
                 // Global blocks use a different element name but the same layout, so the rest of
                 // the parsing serves both.
-                sWBlocksInstanceDB = xDoc.Descendants("SW.Blocks.GlobalDB").FirstOrDefault();
+                xDataBlock = xDoc.Descendants("SW.Blocks.GlobalDB").FirstOrDefault();
             }
-            if (sWBlocksInstanceDB != null)
+            if (xDataBlock != null)
             {
                 // Throws if the block element carries no ID attribute.
-                tBlockView.Id = sWBlocksInstanceDB.Attribute("ID").Value;
+                tBlockView.Id = xDataBlock.Attribute("ID").Value;
 
-                XElement xInstanceOfName = sWBlocksInstanceDB.Descendants("InstanceOfName").FirstOrDefault();
+                XElement xInstanceOfName = xDataBlock.Descendants("InstanceOfName").FirstOrDefault();
                 if (xInstanceOfName != null)
                 {
                     tBlockView.InstanceOfName = xInstanceOfName.Value;
                 }
 
-                XElement xNumber = sWBlocksInstanceDB.Descendants("Number").FirstOrDefault();
+                XElement xNumber = xDataBlock.Descendants("Number").FirstOrDefault();
                 if (xNumber != null)
                 {
                     tBlockView.Number = xNumber.Value;
                 }
 
                 // get the name of the block (not including the .xml)
-                XElement xName = sWBlocksInstanceDB.Descendants("Name").FirstOrDefault();
+                XElement xName = xDataBlock.Descendants("Name").FirstOrDefault();
                 if (xName != null)
                 {
                     tBlockView.Name = xName.Value;
@@ -174,7 +174,7 @@ namespace PortalWorkerv14sp1
 
 
                 // Use this xml file to get all the tags
-                XElement xmlInterface = sWBlocksInstanceDB.Descendants("Interface").FirstOrDefault();
+                XElement xmlInterface = xDataBlock.Descendants("Interface").FirstOrDefault();
 
                 if (xmlInterface != null)
                 {

@@ -148,15 +148,15 @@ namespace PortalWorkerv14sp1
                 }
             }
 
-            foreach (DeviceUserGroup group1 in group.Groups)
+            foreach (DeviceUserGroup childGroup in group.Groups)
             {
                 if (String.IsNullOrEmpty(path))
                 {
-                    ParseDeviceGroupDeviceGroups(group1, cDevices, TIATagNameHelper.MakeSafeTagName(group1.Name));
+                    ParseDeviceGroupDeviceGroups(childGroup, cDevices, TIATagNameHelper.MakeSafeTagName(childGroup.Name));
                 }
                 else
                 {
-                    ParseDeviceGroupDeviceGroups(group1, cDevices, TIATagNameHelper.MakeSafeTagName(path, group1.Name));
+                    ParseDeviceGroupDeviceGroups(childGroup, cDevices, TIATagNameHelper.MakeSafeTagName(path, childGroup.Name));
                 }
             }
 
@@ -305,8 +305,7 @@ namespace PortalWorkerv14sp1
             else
             {
                 string path = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location);
-                char sl = Path.DirectorySeparatorChar;
-                filename = path + sl + dataBlock.Name + ".xml";
+                filename = path + Path.DirectorySeparatorChar + dataBlock.Name + ".xml";
             }
 
             bool bSucceeded = true;

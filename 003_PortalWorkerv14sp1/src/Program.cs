@@ -36,9 +36,8 @@ namespace PortalWorkerv14sp1
                     FileVersionInfo version = FileVersionInfo.GetVersionInfo(Assembly.GetEntryAssembly().Location);
                     System.Console.WriteLine(cmdLine.ShowUsage(Path.GetFileName(Process.GetCurrentProcess().MainModule.FileName), version.FileVersion));  //print usage info to the output console
                 }
-                // Invalid arguments return -1, which lies outside the status values returned
-                // below.
-                return -1;
+                // Invalid arguments return PARAMETER_ERROR.
+                return (int)eExtractorStatus.PARAMETER_ERROR;
             }
             // Standalone runs may still print a warning text from a command line that is valid.
             if ((cmdLine.Standalone) && (!string.IsNullOrEmpty(errMsg)))

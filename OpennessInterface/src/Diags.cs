@@ -27,17 +27,16 @@ namespace OpennessInterface
             {
                 string strFile;
                 // With no SavePath in the settings, the log goes to the current working directory.
-                if (m_bSavePath == null)
+                if (m_strSavePath == null)
                     strFile = "Diags_Extractor.log";
                 else
-                    strFile = m_bSavePath + "Diags_Extractor.log";
+                    strFile = m_strSavePath + "Diags_Extractor.log";
 
                 // The file is opened and closed on each call so that every entry is on disk at
                 // once. There is no locking, so writes from several threads can collide.
                 using (TextWriter writer = new StreamWriter(strFile, true)) // Append
                 {
-                    string s = "[" + DateTime.Now.ToString() + "] " + (cat == DiagCategory.StackTrace ? "Stack Trace: " : "") + str;
-                    writer.WriteLine(s);
+                    writer.WriteLine("[" + DateTime.Now.ToString() + "] " + (cat == DiagCategory.StackTrace ? "Stack Trace: " : "") + str);
                     writer.Flush();
                     writer.Close();
                 }
@@ -101,14 +100,14 @@ namespace OpennessInterface
                                }
                                else if (strProp == "SavePath")
                                {
-                                   m_bSavePath = s.Substring(nIndex + 1);
+                                   m_strSavePath = s.Substring(nIndex + 1);
                                    // A trailing backslash is added so the file name can be joined
                                    // on directly. For example, "C:\Logs" becomes "C:\Logs\". An
                                    // empty value stays empty, and the log is then written relative
                                    // to the working directory.
-                                   if (m_bSavePath.Length > 0 && m_bSavePath[m_bSavePath.Length - 1] != '\\')
+                                   if (m_strSavePath.Length > 0 && m_strSavePath[m_strSavePath.Length - 1] != '\\')
                                    {
-                                       m_bSavePath += "\\";
+                                       m_strSavePath += "\\";
                                    }
                                }
                            }
@@ -139,7 +138,7 @@ namespace OpennessInterface
 
         static public string SavePath()
         {
-            return m_bSavePath;
+            return m_strSavePath;
         }
 
         static public bool Initialized()
@@ -155,7 +154,7 @@ namespace OpennessInterface
         private static bool m_bDiagsInitialized = false;
         private static bool m_bStackTrace = false;
         private static bool m_bShowXML = false;
-        private static string m_bSavePath = null;
+        private static string m_strSavePath = null;
         private static string m_strFileName = "diags.ini";
     };
 }
