@@ -25,7 +25,7 @@ namespace Xi.Common.Support {
 			foreach (string strPart in strSubject.Split(new char[] { ';' }, StringSplitOptions.RemoveEmptyEntries)) {
 				int iEquals = strPart.IndexOf('=');
 				string strKey = strPart.Substring(0, iEquals).Trim().ToLowerInvariant();
-				cOids.Add((DerObjectIdentifier)X509Name.DefaultLookup[strKey]);
+				cOids.Add(X509Name.DefaultLookup[strKey]);
 				cValues.Add(strPart.Substring(iEquals + 1).Trim());
 			}
 			X509Name cName = new X509Name(cOids, cValues);

@@ -322,9 +322,7 @@ namespace xi_gui
             X509Store cStore = new X509Store(StoreName.My, StoreLocation.LocalMachine);
 
             cStore.Open(OpenFlags.ReadWrite);
-            X509Certificate2Collection cCertList = null;
-
-            cCertList = cStore.Certificates.Find(X509FindType.FindByThumbprint, cSSLCert.cCertificate.Thumbprint, false);
+            X509Certificate2Collection cCertList = cStore.Certificates.Find(X509FindType.FindByThumbprint, cSSLCert.cCertificate.Thumbprint, false);
 
             if (cCertList.Count == 1)
             {
@@ -785,7 +783,7 @@ namespace xi_gui
         {
             // Valid TCP ports are 1..65535. The type is unsigned, so only the range needs
             // checking.
-            return ((uPort <= 0xFFFF) && (uPort >= 1));
+            return ((uPort <= System.Net.IPEndPoint.MaxPort) && (uPort >= 1));
         }
 
         /// <summary>

@@ -53,18 +53,18 @@ internal class CBasicHttpConfig : IBindingConfig {
         cBasicHttpSection.Bindings.Add(cBH4);
 
         // add contracts
-        string sBasicHttpLevel = string.Empty;
+        string sBasicHttpBinding = string.Empty;
         // A level other than the three handled leaves the name empty, and read, write and poll
         // then get no named configuration.
         switch(CConfig.Instance.AppConfig.BasicHttpLevel) {
             case CAppConfig.security_levels.None:
-                sBasicHttpLevel = cBH3.Name;
+                sBasicHttpBinding = cBH3.Name;
                 break;
             case CAppConfig.security_levels.Transport:
-                sBasicHttpLevel = cBH1.Name;
+                sBasicHttpBinding = cBH1.Name;
                 break;
             case CAppConfig.security_levels.TransportAndMessage:
-                sBasicHttpLevel = cBH2.Name;
+                sBasicHttpBinding = cBH2.Name;
                 break;
         }
 
@@ -76,7 +76,7 @@ internal class CBasicHttpConfig : IBindingConfig {
         cBasicHTTP.Binding = "basicHttpBinding";
         // without security the management endpoint still uses basic authentication
         cBasicHTTP.BindingConfiguration = CConfig.Instance.AppConfig.BasicHttpLevel != CAppConfig.security_levels.None ?
-            sBasicHttpLevel : cBH4.Name;
+            sBasicHttpBinding : cBH4.Name;
         cBasicHTTP.Contract = "Xi.Contracts.IResourceManagement";
         cService.Endpoints.Add(cBasicHTTP);
 
@@ -85,7 +85,7 @@ internal class CBasicHttpConfig : IBindingConfig {
         cBasicHTTP.Name = "basicHttpRead";
         cBasicHTTP.Address = new Uri("BasicRead", UriKind.Relative);
         cBasicHTTP.Binding = "basicHttpBinding";
-        cBasicHTTP.BindingConfiguration = sBasicHttpLevel;
+        cBasicHTTP.BindingConfiguration = sBasicHttpBinding;
         cBasicHTTP.Contract = "Xi.Contracts.IRead";
         cService.Endpoints.Add(cBasicHTTP);
 
@@ -94,7 +94,7 @@ internal class CBasicHttpConfig : IBindingConfig {
         cBasicHTTP.Name = "basicHttpWrite";
         cBasicHTTP.Address = new Uri("BasicWrite", UriKind.Relative);
         cBasicHTTP.Binding = "basicHttpBinding";
-        cBasicHTTP.BindingConfiguration = sBasicHttpLevel;
+        cBasicHTTP.BindingConfiguration = sBasicHttpBinding;
         cBasicHTTP.Contract = "Xi.Contracts.IWrite";
         cService.Endpoints.Add(cBasicHTTP);
 
@@ -103,7 +103,7 @@ internal class CBasicHttpConfig : IBindingConfig {
         cBasicHTTP.Name = "basicHttpPoll";
         cBasicHTTP.Address = new Uri("BasicPoll", UriKind.Relative);
         cBasicHTTP.Binding = "basicHttpBinding";
-        cBasicHTTP.BindingConfiguration = sBasicHttpLevel;
+        cBasicHTTP.BindingConfiguration = sBasicHttpBinding;
         cBasicHTTP.Contract = "Xi.Contracts.IPoll";
         cService.Endpoints.Add(cBasicHTTP);
     }

@@ -236,11 +236,11 @@ namespace xi_gui {
             String strCN = String.Empty;
             Int32 dwCN = strDN.IndexOf("CN=", 0);
             if (dwCN != -1) {
-                Int32 dwLength = strDN.IndexOf(",", dwCN);
-                if (dwLength == -1) {
-                    dwLength = strDN.Length;
+                Int32 dwEnd = strDN.IndexOf(",", dwCN);
+                if (dwEnd == -1) {
+                    dwEnd = strDN.Length;
                 }
-                strCN = strDN.Substring(dwCN + 3, dwLength - dwCN - 3);
+                strCN = strDN.Substring(dwCN + 3, dwEnd - dwCN - 3);
             }
             return strCN;
         }

@@ -28,7 +28,7 @@ namespace xi_gui
         /// <summary>
         /// The static timer callback reaches only the page that was constructed last.
         /// </summary>
-        private static CGeneralPage sm_cDlg;
+        private static CGeneralPage sm_cPage;
         private Form m_cParent;
         private System.Windows.Forms.Timer m_cTimer = new System.Windows.Forms.Timer();
         private string m_strServiceName = COEMInfo.Instance.ServiceName;
@@ -54,8 +54,8 @@ namespace xi_gui
             _OnTimer();
 
             // Assigned before the timer starts, since the static tick handler dereferences
-            // sm_cDlg.
-            sm_cDlg = this;
+            // sm_cPage.
+            sm_cPage = this;
 
             // A Windows Forms timer ticks on the UI thread, so _OnTimer can touch the controls
             // directly.
@@ -734,8 +734,8 @@ namespace xi_gui
         //========================================================================
         private static void _OnTimerCallback(object myObject, EventArgs myEventArgs)
         {
-            // This handler is static and reaches the page only through sm_cDlg.
-            sm_cDlg._OnTimer();
+            // This handler is static and reaches the page only through sm_cPage.
+            sm_cPage._OnTimer();
         }
 
         //========================================================================

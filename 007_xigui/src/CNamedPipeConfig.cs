@@ -29,7 +29,7 @@ internal class CNamedPipeConfig : IBindingConfig {
 
         // Any level other than None, including Transport and TransportAndMessage, selects the
         // secure binding. These strings must match the binding names added above.
-        string sIPSecurity = CConfig.Instance.AppConfig.NamedPipeLevel == CAppConfig.security_levels.None ?
+        string sNamedPipeBinding = CConfig.Instance.AppConfig.NamedPipeLevel == CAppConfig.security_levels.None ?
             "netPipe" : "netPipeSecure";
 
         // add contracts
@@ -49,7 +49,7 @@ internal class CNamedPipeConfig : IBindingConfig {
         cEndpoint.Name = "namedPipeRead";
         cEndpoint.Address = new Uri("NamedPipeRead", UriKind.Relative);
         cEndpoint.Binding = "netNamedPipeBinding";
-        cEndpoint.BindingConfiguration = sIPSecurity;
+        cEndpoint.BindingConfiguration = sNamedPipeBinding;
         cEndpoint.Contract = "Xi.Contracts.IRead";
         cService.Endpoints.Add(cEndpoint);
 
@@ -59,7 +59,7 @@ internal class CNamedPipeConfig : IBindingConfig {
         // actual endpoint based on Named Pipe endpoint
         cEndpoint.Address = new Uri("NamedPipeWrite", UriKind.Relative);
         cEndpoint.Binding = "netNamedPipeBinding";
-        cEndpoint.BindingConfiguration = sIPSecurity;
+        cEndpoint.BindingConfiguration = sNamedPipeBinding;
         cEndpoint.Contract = "Xi.Contracts.IWrite";
         cService.Endpoints.Add(cEndpoint);
 
@@ -69,7 +69,7 @@ internal class CNamedPipeConfig : IBindingConfig {
         // actual endpoint based on Named Pipe endpoint
         cEndpoint.Address = new Uri("NamedPipeCallback", UriKind.Relative);
         cEndpoint.Binding = "netNamedPipeBinding";
-        cEndpoint.BindingConfiguration = sIPSecurity;
+        cEndpoint.BindingConfiguration = sNamedPipeBinding;
         cEndpoint.Contract = "Xi.Contracts.IRegisterForCallback";
         cService.Endpoints.Add(cEndpoint);
 
@@ -79,7 +79,7 @@ internal class CNamedPipeConfig : IBindingConfig {
         // actual endpoint based on Named Pipe endpoint
         cEndpoint.Address = new Uri("NamedPipePoll", UriKind.Relative);
         cEndpoint.Binding = "netNamedPipeBinding";
-        cEndpoint.BindingConfiguration = sIPSecurity;
+        cEndpoint.BindingConfiguration = sNamedPipeBinding;
         cEndpoint.Contract = "Xi.Contracts.IPoll";
         cService.Endpoints.Add(cEndpoint);
     }

@@ -81,7 +81,6 @@ namespace xi_gui
 
 		private void remove_client_Click(object sender, EventArgs e)
 		{
-			ListView.SelectedListViewItemCollection items = store_list.SelectedItems;
 
 			// The designer sets MultiSelect to false, so at most one row can be selected. The
 			// check also covers the case where nothing is selected.
@@ -107,7 +106,6 @@ namespace xi_gui
 
 		private void view_client_Click(object sender, EventArgs e)
 		{
-			ListView.SelectedListViewItemCollection items = store_list.SelectedItems;
 
 			if (store_list.SelectedItems.Count == 1)
 			{
