@@ -1,5 +1,5 @@
 // Stands in for the OPC DA automation wrapper (the COM server "OPCAutomation"),
-// which this machine lacks. Written from the calls of 004_SimpleVBNETOPCExample only.
+// which this machine lacks. Written from the calls of SimpleVBNETOPCExample only.
 // The server keeps its items in memory. An item ID names its own canonical type: its last
 // dot-separated part is VT_<type> (UI1, I1, UI2, I2, UI4, I4, R4, R8, BOOL, BSTR), or VT_<type>[n]
 // for an array of n elements, e.g. "Sim.VT_R4" or "Sim.VT_I2[3]". A new item holds the type's zero

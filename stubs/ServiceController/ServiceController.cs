@@ -1,5 +1,5 @@
 // Stands in for the Windows service controller (System.ServiceProcess.ServiceController of
-// System.ServiceProcess.dll), which Mono does not implement. Only the members that 007's CService
+// System.ServiceProcess.dll), which Mono does not implement. Only the members that xigui's CService
 // calls are here. A service is installed when a file named after it exists in the folder named by
 // the SERVICES_DIR environment variable (default: "services" in the temp folder); the file holds
 // the service's status word (Stopped, Running, ...), which Start and Stop change.

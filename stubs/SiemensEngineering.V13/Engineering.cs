@@ -1,5 +1,5 @@
 // Stands in for TIA Portal V13 and its Openness API (namespace Siemens.Engineering), which this
-// machine lacks. Written from the calls of 002_PortalWorkerv13 only. The portal opens the plain
+// machine lacks. Written from the calls of PortalWorkerv13 only. The portal opens the plain
 // project file that stubs/SiemensEngineering.Project/ProjectFile.cs describes and reads.
 
 using System;

@@ -1,5 +1,5 @@
 // Stands in for TIA Portal V13 Openness: the hardware objects (Siemens.Engineering.HW), built from
-// the plain project file. Written from the calls of 002_PortalWorkerv13 only. A PLC is a device item
+// the plain project file. Written from the calls of PortalWorkerv13 only. A PLC is a device item
 // of its own kind, ControllerTarget.
 
 using System.Collections.Generic;

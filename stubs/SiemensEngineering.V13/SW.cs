@@ -1,6 +1,6 @@
 // Stands in for TIA Portal V13 Openness: the controller's tags and program blocks
 // (Siemens.Engineering.SW), built from the plain project file. Written from the calls of
-// 002_PortalWorkerv13 only. DataBlock.Export writes the block as an SW.DataBlock document.
+// PortalWorkerv13 only. DataBlock.Export writes the block as an SW.DataBlock document.
 
 using System.Collections.Generic;
 using System.IO;

@@ -1,5 +1,5 @@
 // Stands in for TIA Portal V14 SP1 and its Openness API (namespace Siemens.Engineering), which this
-// machine lacks. Written from the calls of 003_PortalWorkerv14sp1 only. The portal opens the plain
+// machine lacks. Written from the calls of PortalWorkerv14sp1 only. The portal opens the plain
 // project file that stubs/SiemensEngineering.Project/ProjectFile.cs describes and reads.
 
 using System;

@@ -1,6 +1,6 @@
 // Stands in for TIA Portal V14 SP1 Openness: the hardware objects (Siemens.Engineering.HW,
 // Siemens.Engineering.HW.Features), built from the plain project file. Written from the calls of
-// 003_PortalWorkerv14sp1 only.
+// PortalWorkerv14sp1 only.
 
 using System.Collections.Generic;
 using System.Linq;

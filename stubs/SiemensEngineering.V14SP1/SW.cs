@@ -1,5 +1,5 @@
 // Stands in for TIA Portal V14 SP1 Openness: the PLC software (Siemens.Engineering.SW, .SW.Tags,
-// .SW.Blocks), built from the plain project file. Written from the calls of 003_PortalWorkerv14sp1
+// .SW.Blocks), built from the plain project file. Written from the calls of PortalWorkerv14sp1
 // only. DataBlock.Export writes the block as an SW.Blocks.GlobalDB or SW.Blocks.InstanceDB document.
 
 using System.Collections.Generic;
