@@ -6,6 +6,9 @@ using System.Linq;
 using System.Security.Cryptography.X509Certificates;
 using System.Threading;
 using System.Windows.Forms;
+using Org.BouncyCastle.Pkcs;
+using Org.BouncyCastle.Security;
+using Xi.Common.Support;
 using xi_gui;
 using Xunit;
 using static xigui.Tests.Ui;
@@ -187,8 +190,12 @@ namespace xigui.Tests
         {
             WriteConfig();
             string cer = Path.Combine(s_dir, "server.cer"), pfx = Path.Combine(s_dir, "server.pfx");
-            var imported = CAppConfig.CreateSSLCertificate("imported.test");
-            File.WriteAllBytes(pfx, imported.Export(X509ContentType.Pfx, "secret"));
+            // The file gets its password through BouncyCastle: a PFX written by Mono's own Export now
+            // and then reads back without its private key.
+            var bc = new Pkcs12StoreBuilder().Build();
+            bc.Load(new MemoryStream(CCertificate.CreateSelfSignCertificatePfx("CN = imported.test", DateTime.Now, DateTime.Now.AddYears(1))), new char[0]);
+            using (var file = File.Create(pfx)) bc.Save(file, "secret".ToCharArray(), new SecureRandom());
+            var imported = new X509Certificate2(pfx, "secret");
             X509Certificate2 reissued = null;
             try
             {
